@@ -49,7 +49,7 @@ Partial Public Class frmBulkModify
         If dnManager.ModifyMode <> BulkModifyTemplate.ModifyModes.None Then
             'Create the new template
             newTemplate = New BulkModifyTemplate(dnManager.AttributeName, _
-                                    dnManager.a, _
+                                    dnManager.DistinguishedName, _
                                     BulkModifyTemplate.FrameworkTypes.String, _
                                     dnManager.ModifyMode, True)
 
@@ -508,7 +508,7 @@ Partial Public Class frmBulkModify
                 ' ipAddressToInteger before the template is built.
                 If IpAddress1.isValidIPAddress Then
                     'MsRADIUSFramedIPAddress attribute is an integer hence convert
-                    newIPAddress = ipAddressToInteger(IpAddress1.b)
+                    newIPAddress = ipAddressToInteger(IpAddress1.ipAddress)
                     newTemplate = New BulkModifyTemplate("msRADIUSFramedIPAddress", newIPAddress, _
                                                BulkModifyTemplate.FrameworkTypes.Int32, _
                                                BulkModifyTemplate.ModifyModes.Replace, False)

@@ -5,6 +5,65 @@ Partial Public Class SyriVanADLogonHours
 
 #Region " Windows Form Designer generated code "
 
+    ''' <summary>
+    ''' Lays out the week: a row of 24 hour cells (pnlLH1..168) for each day from Sunday, the day
+    ''' buttons on the left, the hour buttons above, and the hour marks above those. Each control
+    ''' is set through its WithEvents field, found by name, so its Handles clauses apply.
+    ''' </summary>
+    Private Sub InitializeComponent()
+        Dim days() As String = {"Sunday", "Monday", "Tuesday", "Wednesday", "Thursday", "Friday", "Saturday"}
+        Dim ctl As Control
+        Me.SuspendLayout()
+        For i As Integer = 1 To 168
+            ctl = New Panel
+            ctl.SetBounds(64 + 15 * ((i - 1) Mod 24), 66 + 24 * ((i - 1) \ 24), 14, 23)
+            CType(ctl, Panel).BorderStyle = BorderStyle.FixedSingle
+            addControl("pnlLH" & i, ctl, "")
+        Next
+        For i As Integer = 1 To 24
+            ctl = New Button
+            ctl.SetBounds(64 + 15 * (i - 1), 48, 14, 16)
+            addControl("bttnHr" & i, ctl, "")
+        Next
+        For i As Integer = 0 To 6
+            ctl = New Button
+            ctl.SetBounds(0, 66 + 24 * i, 62, 23)
+            addControl("bttn" & days(i), ctl, days(i))
+        Next
+        ctl = New Button
+        ctl.SetBounds(0, 48, 62, 16)
+        addControl("bttnAll", ctl, "All")
+        For i As Integer = 1 To 13
+            ctl = New Label
+            ctl.SetBounds(58 + 30 * (i - 1), 32, 24, 14)
+            addControl("Label" & i, ctl, CStr(((i - 1) * 2 + 11) Mod 12 + 1))
+        Next
+        For i As Integer = 14 To 25
+            ctl = New Label
+            ctl.SetBounds(64 + 30 * (i - 14) + 17, 38, 6, 8)
+            addControl("Label" & i, ctl, "'")
+        Next
+        ctl = New Label
+        ctl.SetBounds(64, 235, 360, 18)
+        addControl("Label26", ctl, "Blue: logon permitted    White: logon denied")
+        For Each pic As String In New String() {"picMoon1", "picSun", "picMoon2"}
+            ctl = New PictureBox
+            ctl.SetBounds(IIf(pic = "picMoon1", 64, IIf(pic = "picSun", 228, 392)), 0, 32, 32)
+            CType(ctl, PictureBox).Image = IIf(pic = "picSun", My.Resources.sun, My.Resources.moon).ToBitmap
+            addControl(pic, ctl, "")
+        Next
+        Me.Size = New System.Drawing.Size(427, 255)
+        Me.Name = "SyriVanADLogonHours"
+        Me.ResumeLayout(False)
+    End Sub
+
+    Private Sub addControl(ByVal name As String, ByVal ctl As Control, ByVal text As String)
+        ctl.Name = name
+        ctl.Text = text
+        Me.GetType().GetProperty(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(Me, ctl, Nothing)
+        Me.Controls.Add(ctl)
+    End Sub
+
 #End Region
 
     ''' <summary>

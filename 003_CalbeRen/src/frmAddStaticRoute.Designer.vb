@@ -101,7 +101,7 @@ Partial Class frmAddStaticRoute
         '
         'ipMask
         '
-        Me.ipMask.b = ""
+        Me.ipMask.ipAddress = ""
         Me.ipMask.Location = New System.Drawing.Point(114, 93)
         Me.ipMask.Name = "ipMask"
         Me.ipMask.Size = New System.Drawing.Size(193, 23)
@@ -109,7 +109,7 @@ Partial Class frmAddStaticRoute
         '
         'IpDestination
         '
-        Me.IpDestination.b = ""
+        Me.IpDestination.ipAddress = ""
         Me.IpDestination.Location = New System.Drawing.Point(114, 64)
         Me.IpDestination.Name = "IpDestination"
         Me.IpDestination.Size = New System.Drawing.Size(193, 23)

@@ -23,8 +23,8 @@ Public Class frmAddStaticRoute
             Exit Sub
         End If
 
-        Destination = IpDestination.b
-        Mask = ipMask.b
+        Destination = IpDestination.ipAddress
+        Mask = ipMask.ipAddress
         ' The control allows 1 to Int32.MaxValue, so CInt cannot overflow.
         Metric = CInt(numMetric.Value)
         Me.Close()

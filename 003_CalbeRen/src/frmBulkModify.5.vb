@@ -187,7 +187,7 @@ Partial Public Class frmBulkModify
         ElseIf grpDNEditor.Visible Then
             If dnOther.ModifyMode <> BulkModifyTemplate.ModifyModes.None Then
                 Dim b As New BulkModifyTemplate( _
-                    dnOther.AttributeName, dnOther.Value, _
+                    dnOther.AttributeName, dnOther.DistinguishedName, _
                     BulkModifyTemplate.FrameworkTypes.String, _
                     dnOther.ModifyMode, _
                     True)

@@ -1810,7 +1810,7 @@ Partial Class frmBulkModify
         '
         Me.dnManager.ADBinding = Nothing
         Me.dnManager.AttributeName = "manager"
-        Me.dnManager.Value = ""
+        Me.dnManager.DistinguishedName = ""
         Me.dnManager.Location = New System.Drawing.Point(112, 28)
         Me.dnManager.ModifyMode = BulkModifyTemplate.ModifyModes.None
         Me.dnManager.Name = "dnManager"
@@ -3311,7 +3311,7 @@ Partial Class frmBulkModify
         '
         Me.dnOther.ADBinding = Nothing
         Me.dnOther.AttributeName = ""
-        Me.dnOther.Value = ""
+        Me.dnOther.DistinguishedName = ""
         Me.dnOther.Location = New System.Drawing.Point(13, 30)
         Me.dnOther.ModifyMode = BulkModifyTemplate.ModifyModes.None
         Me.dnOther.Name = "dnOther"

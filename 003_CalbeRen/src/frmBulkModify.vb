@@ -171,6 +171,15 @@ Partial Public Class frmBulkModify
     ''' </summary>
     Dim _adBinding As SyriVanLDAPBinding
 
+    Public Property ADBinding() As SyriVanLDAPBinding
+        Get
+            Return _adBinding
+        End Get
+        Set(ByVal value As SyriVanLDAPBinding)
+            _adBinding = value
+        End Set
+    End Property
+
     ''' <summary>
     ''' An ArrayList holds items as Object and is not thread-safe. Filling it on a BackgroundWorker
     ''' while the UI enumerates it can raise InvalidOperationException.

@@ -471,7 +471,7 @@ End Class
     Public ReplacePlaceHolders As Boolean = True
     Public FrameworkType As FrameworkTypes
 
-    Sub New(ByVal attribute As String, ByVal newValue As Object, ByVal type As FrameworkTypes, ByVal modifyMode As ModifyModes, ByVal replacePlaceHolders As Boolean)
+    Sub New(ByVal attribute As String, ByVal newValue As Object, ByVal type As FrameworkTypes, ByVal modifyMode As ModifyModes, Optional ByVal replacePlaceHolders As Boolean = False)
         Me.Attribute = attribute
         Me.FrameworkType = type
         ' Clear mode carries no values, so newValue is ignored.
@@ -485,7 +485,7 @@ End Class
     ''' <summary>
     ''' This overload starts with no values. The caller fills NewValues.
     ''' </summary>
-    Sub New(ByVal attribute As String, ByVal type As FrameworkTypes, ByVal modifyMode As ModifyModes, ByVal replacePlaceHolders As Boolean)
+    Sub New(ByVal attribute As String, ByVal type As FrameworkTypes, ByVal modifyMode As ModifyModes, Optional ByVal replacePlaceHolders As Boolean = False)
         Me.Attribute = attribute
         Me.FrameworkType = type
         Me.ModifyMode = modifyMode

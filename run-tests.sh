@@ -1,0 +1,29 @@
+#!/bin/bash
+# Installs what is missing (Mono, Xvfb, Samba), builds every part, starts the stand-in domain
+# controller and runs every test project under Mono and Xvfb. Ends with "N passed, N failed".
+set -e
+cd "$(dirname "$0")"
+missing=""
+command -v mono >/dev/null || missing="$missing mono-complete"
+command -v xvfb-run >/dev/null || missing="$missing xvfb xauth"
+command -v samba-tool >/dev/null || missing="$missing samba samba-ad-dc winbind"
+command -v ldapsearch >/dev/null || missing="$missing ldap-utils"
+if [ -n "$missing" ]; then
+    apt-get update
+    DEBIAN_FRONTEND=noninteractive apt-get install -y $missing
+fi
+dotnet build BulkADUsers.slnx -nologo -v q
+[ -f stubs/samba/dc.sh ] && bash stubs/samba/dc.sh start
+export MONO_IOMAP=all
+runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
+passed=0; failed=0; status=0
+for dll in tests/*/bin/Debug/net48/*.Tests.dll; do
+    out=$(xvfb-run -a mono "$runner" "$dll" 2>&1) || status=1
+    echo "$out"
+    line=$(echo "$out" | grep -o 'Total: [0-9]*, Errors: [0-9]*, Failed: [0-9]*' | tail -1)
+    [ -z "$line" ] && { status=1; continue; }
+    read total errors fails <<<"$(echo "$line" | grep -o '[0-9]*' | tr '\n' ' ')"
+    failed=$((failed + fails + errors)); passed=$((passed + total - fails))
+done
+echo "$passed passed, $failed failed"
+[ "$failed" -eq 0 ] && exit $status || exit 1

@@ -93,7 +93,7 @@ Partial Public Class frmBulkADUsers
             Dim updateTemplates As New List(Of BulkModifyTemplate), updateTemplate As BulkModifyTemplate
             ' A move is expressed as a single Set of ParentContainer to the chosen OU and runs
             ' through the same worker as a bulk modify.
-            updateTemplate = New BulkModifyTemplate("ParentContainer", frmSelectExcludeOU.SelectedOU, BulkModifyTemplate.FrameworkTypes.None, BulkModifyTemplate.ModifyModes.[Set], False)
+            updateTemplate = New BulkModifyTemplate("ParentContainer", frmSelectExcludeOU.SelectedOU, BulkModifyTemplate.FrameworkTypes.NotApplicable, BulkModifyTemplate.ModifyModes.Replace, False)
             updateTemplates.Add(updateTemplate)
             updateInfo = New UpdateUserInfo
             updateInfo.BulkModifyTemplates = updateTemplates

@@ -43,7 +43,7 @@ Partial Public Class frmBulkADUsers
         Next
 
         'Create log file
-        bmLog.CreateNew(LogFileFolder(True), False)
+        bmLog.CreateNew(Common.LogFileFolder(True), False)
 
         For Each dr As DataRow In dtUsers.Rows
 
@@ -80,18 +80,18 @@ Partial Public Class frmBulkADUsers
                 setRowProperties(dr, adObject)
             End If
 
-            ' Status starts as the result enum's name, for example "Failed", and failures and
+            ' Status starts as the result enum's name, for example "Failure", and failures and
             ' warnings then get a pointer to the log added.
             dr("Status") = System.Enum.GetName(GetType(BulkModifyResult.ResultType), currentUser.UserResult)
             If generatePasswords Then setImage(dr, adObject)
 
             Select Case currentUser.UserResult
-                Case BulkModifyResult.ResultType.Failed
+                Case BulkModifyResult.ResultType.Failure
                     dr("Status") &= ": (See log for more information)"
                     updateInfo.Progress.AddError(adObject.Properties("sAMAccountName").Value, currentUser.ResultText)
-                ' Partial success and no change count as warnings, not errors, so only Failed
+                ' Validation errors and no change count as warnings, not errors, so only Failure
                 ' results raise the error count.
-                Case BulkModifyResult.ResultType.Warning, BulkModifyResult.ResultType.PartialSuccess, BulkModifyResult.ResultType.NoChange
+                Case BulkModifyResult.ResultType.Warning, BulkModifyResult.ResultType.ValidationError, BulkModifyResult.ResultType.NoChange
                     dr("Status") &= ": (See log for more information)"
                     updateInfo.Progress.AddWarning(adObject.Properties("sAMAccountName").Value, currentUser.ResultText)
                 Case BulkModifyResult.ResultType.Success
@@ -242,7 +242,7 @@ Partial Public Class frmBulkADUsers
         setStatus("Enabling User Accounts...", picEnable)
 
         'Update each account
-        Dim TemplateEnabled As New BulkModifyTemplate("AccountIsDisabled", False, BulkModifyTemplate.FrameworkTypes.ADsPath, BulkModifyTemplate.ModifyModes.Replace, False)
+        Dim TemplateEnabled As New BulkModifyTemplate("AccountIsDisabled", False, BulkModifyTemplate.FrameworkTypes.Boolean, BulkModifyTemplate.ModifyModes.Replace, False)
         Dim Templates As New List(Of BulkModifyTemplate)
         Templates.Add(TemplateEnabled)
         ' A new UpdateUserInfo is built for each run so settings from an earlier operation cannot
@@ -262,7 +262,7 @@ Partial Public Class frmBulkADUsers
         setStatus("Disabling User Accounts...", picDisable)
 
         'Update each account
-        Dim TemplateDisabled As New BulkModifyTemplate("AccountIsDisabled", True, BulkModifyTemplate.FrameworkTypes.ADsPath, BulkModifyTemplate.ModifyModes.Replace, False)
+        Dim TemplateDisabled As New BulkModifyTemplate("AccountIsDisabled", True, BulkModifyTemplate.FrameworkTypes.Boolean, BulkModifyTemplate.ModifyModes.Replace, False)
         Dim templates As New List(Of BulkModifyTemplate)
         templates.Add(TemplateDisabled)
         updateInfo = New UpdateUserInfo
@@ -335,7 +335,7 @@ Partial Public Class frmBulkADUsers
                 Try
                     'set password
                     adObject.SetPassword(newPassword)
-                    LogEntry("Password Change", adObject.sAMAccountName, "Succeeded", EventLogEntryType.SuccessAudit)
+                    Common.LogEntry("Password Change", adObject.sAMAccountName, "Succeeded", EventLogEntryType.SuccessAudit)
 
                     'set force change
                     If chkForceChange.Checked Then
@@ -355,11 +355,11 @@ Partial Public Class frmBulkADUsers
                                 ' The must-change flag needs its own commit, and failing to set it
                                 ' is only a warning because the password has already been changed.
                                 adObject.CommitChanges()
-                                LogEntry("Set 'User must change password at next logon':True", adObject.sAMAccountName, "Succeeded", EventLogEntryType.SuccessAudit)
+                                Common.LogEntry("Set 'User must change password at next logon':True", adObject.sAMAccountName, "Succeeded", EventLogEntryType.SuccessAudit)
                             Catch ex3 As Exception
                                 updateInfo.Progress.AddWarning(userRow("sAMAccountName"), "Unable to set 'User must change password at next logon':" & ex3.Message)
                                 userRow("Status") &= "Warning: Unable to set 'User must change password at next logon':" & ex3.Message & vbCrLf
-                                LogEntry("Set 'User must change password at next logon':True", adObject.sAMAccountName, ex3.Message, EventLogEntryType.FailureAudit)
+                                Common.LogEntry("Set 'User must change password at next logon':True", adObject.sAMAccountName, ex3.Message, EventLogEntryType.FailureAudit)
                             End Try
                         End If
                     End If
@@ -370,12 +370,12 @@ Partial Public Class frmBulkADUsers
                         ' went through.
                         If adObject.IsAccountLocked Then
                             adObject.UnlockAccount()
-                            LogEntry("Unlock Account", adObject.sAMAccountName, "Succeeded", EventLogEntryType.SuccessAudit)
+                            Common.LogEntry("Unlock Account", adObject.sAMAccountName, "Succeeded", EventLogEntryType.SuccessAudit)
                         End If
                     Catch ex2 As Exception
                         updateInfo.Progress.AddWarning(userRow("sAMAccountName"), "Error unlocking account:" & ex2.Message)
                         userRow("Status") &= "Error unlocking account:" & ex2.Message & vbCrLf
-                        LogEntry("Unlock Account", adObject.sAMAccountName, ex2.Message, EventLogEntryType.FailureAudit)
+                        Common.LogEntry("Unlock Account", adObject.sAMAccountName, ex2.Message, EventLogEntryType.FailureAudit)
                     End Try
 
                     ' An empty Status means no warning or error text was added for this row, so
@@ -387,7 +387,7 @@ Partial Public Class frmBulkADUsers
                 Catch ex As Exception
                     ' When SetPassword fails, the force-change and unlock steps for this account
                     ' are skipped.
-                    LogEntry("Password Change", adObject.sAMAccountName, ex.Message, EventLogEntryType.FailureAudit)
+                    Common.LogEntry("Password Change", adObject.sAMAccountName, ex.Message, EventLogEntryType.FailureAudit)
                     updateInfo.Progress.AddError(userRow("sAMAccountName"), ex.Message)
                     userRow("Status") &= ex.Message & vbCrLf
                 End Try

@@ -141,16 +141,16 @@ Partial Public Class frmBulkADUsers
                 ' spreadsheet deletes that value rather than leaving it unchanged.
                 If newVal = "" Then
                     'need to do Clear
-                    modTemp = New BulkModifyTemplate(att, BulkModifyTemplate.FrameworkTypes.ActiveDirectory, BulkModifyTemplate.ModifyModes.Clear, False)
+                    modTemp = New BulkModifyTemplate(att, BulkModifyTemplate.FrameworkTypes.String, BulkModifyTemplate.ModifyModes.Clear, False)
 
                 Else
                     If updateInfo.MultiValuedSep Is Nothing Then
-                        modTemp = New BulkModifyTemplate(att, BulkModifyTemplate.FrameworkTypes.ActiveDirectory, BulkModifyTemplate.ModifyModes.Overwrite, False)
+                        modTemp = New BulkModifyTemplate(att, BulkModifyTemplate.FrameworkTypes.String, BulkModifyTemplate.ModifyModes.Replace, False)
                         modTemp.NewValues.Add(newVal) 'just add it as it is
                     Else 'we need d split operation
 
                         'ignore multivalued separators for single valued attributes
-                        modTemp = New BulkModifyTemplate(att, BulkModifyTemplate.FrameworkTypes.ActiveDirectory, BulkModifyTemplate.ModifyModes.Overwrite, False)
+                        modTemp = New BulkModifyTemplate(att, BulkModifyTemplate.FrameworkTypes.String, BulkModifyTemplate.ModifyModes.Replace, False)
 
                         ' Single-valued attributes are never split, so a separator character
                         ' inside such a value is kept. If the schema lookup failed for an

@@ -34,7 +34,7 @@ Partial Public Class frmBulkADUsers
         Dim strVersion As String
         Dim result As Boolean
         objRegistryKey = Microsoft.Win32.Registry.ClassesRoot
-        objExcel = objRegistryKey.OpenSubKey("\Excel.Application\CurVer", False)
+        objExcel = objRegistryKey.OpenSubKey("Excel.Application\CurVer", False)
         ' A missing key means Excel is treated as not installed.
         If objExcel Is Nothing Then
             result = False
@@ -423,10 +423,10 @@ Partial Public Class frmBulkADUsers
                         ' An emptied cell (or DBNull) removes the attribute instead of writing an
                         ' empty string.
                         If newVal = "" Then
-                            Dim template As BulkModifyTemplate = New BulkModifyTemplate(dtUsers.Columns(col).ColumnName, BulkModifyTemplate.FrameworkTypes.ActiveDirectory, BulkModifyTemplate.ModifyModes.RemoveAttribute, False)
+                            Dim template As BulkModifyTemplate = New BulkModifyTemplate(dtUsers.Columns(col).ColumnName, BulkModifyTemplate.FrameworkTypes.String, BulkModifyTemplate.ModifyModes.Clear, False)
                             templates.Add(template)
                         Else
-                            Dim template As BulkModifyTemplate = New BulkModifyTemplate(dtUsers.Columns(col).ColumnName, BulkModifyTemplate.FrameworkTypes.ActiveDirectory, BulkModifyTemplate.ModifyModes.SetAttributeToValue, False)
+                            Dim template As BulkModifyTemplate = New BulkModifyTemplate(dtUsers.Columns(col).ColumnName, BulkModifyTemplate.FrameworkTypes.String, BulkModifyTemplate.ModifyModes.Replace, False)
                             ' colNames holds only single-valued attributes, which take the cell
                             ' text whole. Any other column is split, so with a separator of ";"
                             ' the text "a;b" adds two values.

@@ -579,13 +579,13 @@ Partial Public Class frmBulkADUsers
 
     ''' <summary>
     ''' Any failure reading the online version is swallowed so that the check never interrupts use.
-    ''' The about box appears only when VersionCheck reports a newer version.
+    ''' The about box appears only when VersionCheck reports this version older than the online one.
     ''' </summary>
     Private Sub bwkVersionCheck_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bwkVersionCheck.DoWork
         Try
             Dim onlineVersion As String = SolreNo.Common.ReadFromURL(My.Resources.LatestVersionURL)
             Dim currentVersion As String = Application.ProductVersion
-            If SolreNo.Common.VersionCheck(onlineVersion, currentVersion) = SolreNo.Common.VersionCompare.NewerVersion Then
+            If SolreNo.Common.VersionCheck(onlineVersion, currentVersion) = SolreNo.Common.VersionCompare.Older Then
                 showAbout()
             End If
         Catch ex As Exception

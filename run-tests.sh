@@ -8,13 +8,15 @@ command -v mono >/dev/null || missing="$missing mono-complete"
 command -v xvfb-run >/dev/null || missing="$missing xvfb xauth"
 command -v samba-tool >/dev/null || missing="$missing samba samba-ad-dc winbind"
 command -v ldapsearch >/dev/null || missing="$missing ldap-utils"
+command -v gcc >/dev/null || missing="$missing gcc libc6-dev"
 if [ -n "$missing" ]; then
     apt-get update
     DEBIAN_FRONTEND=noninteractive apt-get install -y $missing
 fi
 dotnet build BulkADUsers.slnx -nologo -v q
 [ -f stubs/samba/dc.sh ] && bash stubs/samba/dc.sh start
-export MONO_IOMAP=all
+bash stubs/Excel/register.sh
+export MONO_IOMAP=all PATH="$PWD/stubs/cscript:$PATH"
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
 passed=0; failed=0; status=0
 for dll in tests/*/bin/Debug/net48/*.Tests.dll; do

@@ -356,10 +356,10 @@ End Class
                 attributeValue = CStr(user.Properties.Item(attrText).Value)
             Else
                 ' With nullvalue the fallback is used as is. Find/replace, transforms and
-                ' prefixtext/postfixtext are not applied.
+                ' prefixtext/postfixtext are not applied; later placeholders still are.
                 If attrElement.HasAttribute("nullvalue") Then
                     attributeValue = attrElement.Attributes("nullvalue").Value
-                    Return prefix & attributeValue & suffix
+                    Return prefix & attributeValue & replacePlaceholders(suffix, user)
                 Else
                     ' A missing property without nullvalue throws, which the constructor turns
                     ' into a ValidationError.

@@ -1007,6 +1007,55 @@ Partial Public Class frmBulkModify
         'Call utility procedure to display dialog form
         Call mvStringPromptEdit("Other Web Page", "url", bttnOtherWebPage)
     End Sub
+    Private Sub bttnOtherHomePhone_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bttnOtherHomePhone.Click
+        Call mvStringPromptEdit("Other Home Phone", "otherHomePhone", bttnOtherHomePhone)
+    End Sub
+    Private Sub bttnOtherPager_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bttnOtherPager.Click
+        Call mvStringPromptEdit("Other Pager", "otherPager", bttnOtherPager)
+    End Sub
+    Private Sub bttnOtherMobile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bttnOtherMobile.Click
+        Call mvStringPromptEdit("Other Mobile", "otherMobile", bttnOtherMobile)
+    End Sub
+    Private Sub bttnOtherFax_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bttnOtherFax.Click
+        Call mvStringPromptEdit("Other Fax", "otherFacsimileTelephoneNumber", bttnOtherFax)
+    End Sub
+    Private Sub bttnOtherIPPhone_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bttnOtherIPPhone.Click
+        Call mvStringPromptEdit("Other IP Phone", "otherIpPhone", bttnOtherIPPhone)
+    End Sub
+    Private Sub lnkCN_FirstNameLastName_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkCN_FirstNameLastName.LinkClicked
+        svsCN.Value = "<attr>givenName</attr> <attr>sn</attr>"
+    End Sub
+    Private Sub lnkCN_LastNameFirstName_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkCN_LastNameFirstName.LinkClicked
+        svsCN.Value = "<attr>sn</attr>, <attr>givenName</attr>"
+    End Sub
+    Private Sub lnkDisplayName_FirstNameLastName_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkDisplayName_FirstNameLastName.LinkClicked
+        svsDisplayName.Value = "<attr>givenName</attr> <attr>sn</attr>"
+    End Sub
+    Private Sub lnkDisplayName_LastNameFirstName_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkDisplayName_LastNameFirstName.LinkClicked
+        svsDisplayName.Value = "<attr>sn</attr>, <attr>givenName</attr>"
+    End Sub
+    Private Sub lnkProfile_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkProfile.LinkClicked
+        svsProfile.Value = "\\server\share\<attr>sAMAccountName</attr>"
+    End Sub
+    Private Sub lnkHomeFolder_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkHomeFolder.LinkClicked
+        If chkEnableHomeDrive.Checked Then
+            txtHomeFolder.Text = "\\server\share\<attr>sAMAccountName</attr>"
+        End If
+    End Sub
+    Private Sub chkEnableLocalPath_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkEnableLocalPath.CheckedChanged
+        txtLocalPath.Enabled = chkEnableLocalPath.Checked
+    End Sub
+    Private Sub chkEnableHomeDrive_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkEnableHomeDrive.CheckedChanged
+        txtHomeFolder.Enabled = chkEnableHomeDrive.Checked
+        cboHomeDrive.Enabled = chkEnableHomeDrive.Checked
+    End Sub
+    Private Sub chkClearHome_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkClearHome.CheckedChanged
+        chkEnableLocalPath.Enabled = Not chkClearHome.Checked
+        chkEnableHomeDrive.Enabled = Not chkClearHome.Checked
+        txtLocalPath.Enabled = chkEnableLocalPath.Checked And Not chkClearHome.Checked
+        txtHomeFolder.Enabled = chkEnableHomeDrive.Checked And Not chkClearHome.Checked
+        cboHomeDrive.Enabled = chkEnableHomeDrive.Checked And Not chkClearHome.Checked
+    End Sub
 
     ''' <summary>
     ''' This runs on the worker thread, so it only sets the field. The controls are updated in

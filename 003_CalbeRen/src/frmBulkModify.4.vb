@@ -27,6 +27,47 @@ Partial Public Class frmBulkModify
         End If
     End Sub
 
+    Private Sub AccountOptions_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles chkEnableUserMustChangePassword.CheckedChanged, chkEnableUserCannotChangePassword.CheckedChanged, chkEnablePasswordNeverExpires.CheckedChanged, chkEnableReversibleEncryption.CheckedChanged, chkEnableAccountIsDisabled.CheckedChanged, chkEnableSmartCardIsRequired.CheckedChanged, chkEnableAccountIsTrusted.CheckedChanged, chkEnableAccountIsSensitive.CheckedChanged, chkEnableUseDES.CheckedChanged, chkEnableDoNotRequireKerberos.CheckedChanged
+        chkUserMustChangePassword.Enabled = chkEnableUserMustChangePassword.Checked
+        chkUserCannotChangePassword.Enabled = chkEnableUserCannotChangePassword.Checked
+        chkPasswordNeverExpires.Enabled = chkEnablePasswordNeverExpires.Checked
+        chkReversibleEncryption.Enabled = chkEnableReversibleEncryption.Checked
+        chkAccountIsDisabled.Enabled = chkEnableAccountIsDisabled.Checked
+        chkSmartCardIsRequired.Enabled = chkEnableSmartCardIsRequired.Checked
+        chkAccountIsTrusted.Enabled = chkEnableAccountIsTrusted.Checked
+        chkAccountIsSensitive.Enabled = chkEnableAccountIsSensitive.Checked
+        chkUseDES.Enabled = chkEnableUseDES.Checked
+        chkDoNotRequireKerberos.Enabled = chkEnableDoNotRequireKerberos.Checked
+    End Sub
+
+    Private Sub chkEnableAccountExpires_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles chkEnableAccountExpires.CheckedChanged
+        grpAccountExpires.Enabled = chkEnableAccountExpires.Checked
+    End Sub
+
+    Private Sub optExpireEndOf_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles optExpireEndOf.CheckedChanged
+        dtmAccountExpires.Enabled = optExpireEndOf.Checked
+    End Sub
+
+    Private Sub chkLogonHoursEnabled_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles chkLogonHoursEnabled.CheckedChanged
+        LogonHours1.Enabled = chkLogonHoursEnabled.Checked
+    End Sub
+
+    Private Sub bttnLogonHours_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bttnLogonHours.Click
+        TabC.SelectedTab = tabLogonHours
+    End Sub
+
+    Private Sub bttnLogonWorkstations_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bttnLogonWorkstations.Click
+        Call mvStringPromptEdit("Log On To", "userWorkstations", bttnLogonWorkstations)
+    End Sub
+
+    Private Sub lnkUPN_sAMAccountName_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkUPN_sAMAccountName.LinkClicked
+        svsUPN.Value = "<attr>sAMAccountName</attr>@" & ADBinding.GetDomainDNSName
+    End Sub
+
+    Private Sub lnksAMAccountName_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnksAMAccountName.LinkClicked
+        svsUserName.Value = "<attr>givenName</attr>.<attr>sn</attr>"
+    End Sub
+
     Private Sub MemberOfActions_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles optNone.CheckedChanged, optRemove.CheckedChanged, optAppend.CheckedChanged, optReplace.CheckedChanged
         lblmoNone.Visible = optNone.Checked
         lblmoAppend.Visible = optAppend.Checked
@@ -43,11 +84,11 @@ Partial Public Class frmBulkModify
         End If
     End Sub
 
-    Private Sub bwkPrimaryGroupList_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub bwkPrimaryGroupList_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bwkPrimaryGroupList.DoWork
         getPrimaryGroupList()
     End Sub
 
-    Private Sub bwkPrimaryGroupList_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub bwkPrimaryGroupList_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bwkPrimaryGroupList.RunWorkerCompleted
         ' The combo displays the group's sAMAccountName and uses its primaryGroupToken as the
         ' value. Clearing Text leaves no group shown as selected.
         Me.cboPrimaryGroup.DataSource = New BindingSource(primaryGrpList, Nothing)

@@ -396,7 +396,7 @@ Partial Public Class frmBulkModify
         chkEndNever.Enabled = chkEnableEndSession.Checked
     End Sub
 
-    Private Sub chkEndNever_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub chkEndNever_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkEndNever.CheckedChanged
         If chkEndNever.Checked Then
             numEndDays.Value = 0
             numEndHours.Value = 0
@@ -409,7 +409,7 @@ Partial Public Class frmBulkModify
         End If
     End Sub
 
-    Private Sub chkActiveNever_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub chkActiveNever_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkActiveNever.CheckedChanged
         If chkActiveNever.Checked Then
             numActiveDays.Value = 0
             numActiveHours.Value = 0
@@ -421,7 +421,7 @@ Partial Public Class frmBulkModify
         End If
     End Sub
 
-    Private Sub chkIdleNever_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub chkIdleNever_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkIdleNever.CheckedChanged
         If chkIdleNever.Checked Then
             numIdleDays.Value = 0
             numIdleHours.Value = 0
@@ -433,7 +433,7 @@ Partial Public Class frmBulkModify
         End If
     End Sub
 
-    Private Sub numEnd_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub numEnd_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles numEndDays.ValueChanged, numEndHours.ValueChanged, NumEndMin.ValueChanged
         ' A total of zero days, hours and minutes is the same as Never. Any non-zero field clears
         ' it.
         If (numEndDays.Value + numEndHours.Value + NumEndMin.Value) = 0 Then
@@ -442,7 +442,7 @@ Partial Public Class frmBulkModify
             chkEndNever.Checked = False
         End If
     End Sub
-    Private Sub numActive_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub numActive_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles numActiveDays.ValueChanged, numActiveHours.ValueChanged, numActiveMin.ValueChanged
         ' Keeps the Never box matched to the active-session spinners.
         If (numActiveDays.Value + numActiveHours.Value + numActiveMin.Value) = 0 Then
             chkActiveNever.Checked = True
@@ -451,7 +451,7 @@ Partial Public Class frmBulkModify
         End If
     End Sub
 
-    Private Sub numIdle_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub numIdle_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles numIdleDays.ValueChanged, numIdleHours.ValueChanged, numIdleMin.ValueChanged
         ' Keeps the Never box matched to the idle-session spinners.
         If (numIdleDays.Value + numIdleHours.Value + numIdleMin.Value) = 0 Then
             chkIdleNever.Checked = True
@@ -502,22 +502,22 @@ Partial Public Class frmBulkModify
 
 #Region " GRP FEATURES - START PROGRAM AT LOGON"
 
-    Private Sub chkEnableConnectDrives_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub chkEnableConnectDrives_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkEnableConnectDrives.CheckedChanged
         chkConnectDrives.Enabled = chkEnableConnectDrives.Checked
     End Sub
 
-    Private Sub chkEnableConnectPrinters_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub chkEnableConnectPrinters_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkEnableConnectPrinters.CheckedChanged
         chkConnectPrinters.Enabled = chkEnableConnectPrinters.Checked
     End Sub
 
-    Private Sub chkEnableDefaultToMainPrinter_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub chkEnableDefaultToMainPrinter_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkEnableDefaultToMainPrinter.CheckedChanged
         chkDefaultToMainPrinter.Enabled = chkEnableDefaultToMainPrinter.Checked
     End Sub
 
     ''' <summary>
     ''' Program path and start folder apply only when a logon program is set.
     ''' </summary>
-    Private Sub chkStartProgramAtLogon_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub chkStartProgramAtLogon_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkStartProgramAtLogon.CheckedChanged
         txtProgramFileName.Enabled = chkStartProgramAtLogon.Checked
         txtStartIn.Enabled = chkStartProgramAtLogon.Checked
     End Sub
@@ -530,7 +530,7 @@ Partial Public Class frmBulkModify
     ''' Local path and connect-drive are exclusive. Checking one clears and disables the other. The
     ''' local-path check is applied first, so it wins if both are set at once.
     ''' </summary>
-    Private Sub EmableTSHomeFolder_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub EmableTSHomeFolder_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkTSLocalPath.CheckedChanged, chkTSConnect.CheckedChanged
         If chkTSLocalPath.Checked Then
             chkTSConnect.Checked = False
             chkTSConnect.Enabled = False
@@ -551,15 +551,15 @@ Partial Public Class frmBulkModify
     ''' <summary>
     ''' Clearing the home folder disables every path input, since no path applies.
     ''' </summary>
-    Private Sub chkClearHome_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-        chkTSConnect.Enabled = Not chkClearTSHomeFolder.Checked
-        chkTSLocalPath.Enabled = Not chkClearTSHomeFolder.Checked
-        txtTSLocalPath.Enabled = Not chkClearTSHomeFolder.Checked
-        txtTSHomeFolder.Enabled = Not chkClearTSHomeFolder.Checked
-        cboTSHomeDrive.Enabled = Not chkClearTSHomeFolder.Checked
+    Private Sub chkClearTSHomeFolder_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkClearTSHomeFolder.CheckedChanged
+        chkTSConnect.Enabled = Not chkClearTSHomeFolder.Checked And Not chkTSLocalPath.Checked
+        chkTSLocalPath.Enabled = Not chkClearTSHomeFolder.Checked And Not chkTSConnect.Checked
+        txtTSLocalPath.Enabled = Not chkClearTSHomeFolder.Checked And chkTSLocalPath.Checked
+        txtTSHomeFolder.Enabled = Not chkClearTSHomeFolder.Checked And chkTSConnect.Checked
+        cboTSHomeDrive.Enabled = Not chkClearTSHomeFolder.Checked And chkTSConnect.Checked
     End Sub
 
-    Private Sub lnkTSHomeFolder_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub lnkTSHomeFolder_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkTSHomeFolder.LinkClicked
         If chkTSConnect.Checked Then
             ' Fills a sample UNC path ending in an attribute tag for sAMAccountName. It is set
             ' only when the connect option is on, because the box is disabled otherwise.
@@ -567,7 +567,7 @@ Partial Public Class frmBulkModify
         End If
     End Sub
 
-    Private Sub lnkTSProfile_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub lnkTSProfile_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkTSProfile.LinkClicked
         ' Same sample path for the profile, written whatever the other options are.
         svsTSProfilePath.Value = "\\server\share\<attr>sAMAccountName</attr>"
     End Sub
@@ -576,7 +576,7 @@ Partial Public Class frmBulkModify
 
 #Region " GRP FEATURES - MISC"
 
-    Private Sub chkEnableAllowLogon_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub chkEnableAllowLogon_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkEnableAllowLogon.CheckedChanged
         chkAllowLogon.Enabled = chkEnableAllowLogon.Checked
     End Sub
 

@@ -1,4 +1,3 @@
-Imports System.Collections.ObjectModel
 
 Public Class ProgramRulesTests
 

@@ -1,0 +1,93 @@
+
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Starts the program's main form as the program does, against the stand-in domain controller,
+''' and answers the dialogs it opens.
+''' </summary>
+Friend Module Program
+    Friend Const Server As String = "localhost"
+    Friend Const Admin As String = "Administrator@corp.example"
+    Friend Const AdminPassword As String = "P@ssw0rd1"
+    Friend Const Root As String = "DC=corp,DC=example"
+
+    Private ReadOnly answers As New List(Of KeyValuePair(Of String, Action(Of Form)))
+    Private ReadOnly answered As New List(Of Form)
+    Private WithEvents watcher As New Timer With {.Interval = 100}
+
+    ''' <summary>
+    ''' The next form whose type (or, for message boxes, caption) is named gets the action once it shows.
+    ''' </summary>
+    Friend Sub Answer(ByVal formName As String, ByVal action As Action(Of Form))
+        answers.Add(New KeyValuePair(Of String, Action(Of Form))(formName, action))
+        watcher.Start()
+    End Sub
+
+    Private Sub watcher_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles watcher.Tick
+        For Each f As Form In New ArrayList(Application.OpenForms)
+            If answered.Contains(f) OrElse Not f.Visible Then Continue For
+            For Each a As KeyValuePair(Of String, Action(Of Form)) In answers
+                If a.Key = f.GetType().Name OrElse a.Key = f.Text Then
+                    answers.Remove(a)
+                    answered.Add(f)
+                    a.Value.Invoke(f)
+                    Exit For
+                End If
+            Next
+        Next
+    End Sub
+
+    ''' <summary>Clicks the named button of a form, found among all its controls.</summary>
+    Friend Sub Click(ByVal f As Form, ByVal buttonName As String)
+        CType(f.Controls.Find(buttonName, True)(0), Button).PerformClick()
+    End Sub
+
+    Friend Function Control(ByVal f As Form, ByVal name As String) As Control
+        Return f.Controls.Find(name, True)(0)
+    End Function
+
+    ''' <summary>
+    ''' Starts the main form with the given command line, behind the registration nag ("Register
+    ''' Later"), and waits until its Load has run.
+    ''' </summary>
+    Friend Function Start(ByVal ParamArray args() As String) As frmBulkADUsers
+        GetType(ApplicationServices.ConsoleApplicationBase).GetProperty("InternalCommandLine", BindingFlags.Instance Or BindingFlags.NonPublic) _
+            .SetValue(Global.BulkADUsers.My.MyProject.Application, New ReadOnlyCollection(Of String)(args), Nothing)
+        Answer("frmRegister", Sub(f) Click(f, "bttnRegisterLater"))
+        Dim frm As New frmBulkADUsers
+        frm.Show()
+        Application.DoEvents()
+        Return frm
+    End Function
+
+    ''' <summary>Starts the program connected to the domain controller as its administrator.</summary>
+    Friend Function StartConnected() As frmBulkADUsers
+        Return Start("-s", Server, "-u", Admin, "-p", AdminPassword, "-root", Root)
+    End Function
+
+    ''' <summary>Calls one of the form's private handlers or methods, as its menu or button would.</summary>
+    Friend Function Run(ByVal frm As Object, ByVal method As String, ByVal ParamArray args() As Object) As Object
+        Dim m As MethodInfo = frm.GetType().GetMethods(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public) _
+            .First(Function(x) x.Name = method AndAlso x.GetParameters().Length = args.Length)
+        Return m.Invoke(frm, args)
+    End Function
+
+    Friend Function Field(ByVal obj As Object, ByVal name As String) As Object
+        Return obj.GetType().GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(obj)
+    End Function
+
+    ''' <summary>Pumps messages until the form's workers are idle and no answer is pending.</summary>
+    Friend Sub WaitIdle(ByVal frm As frmBulkADUsers, Optional ByVal seconds As Integer = 60)
+        Dim until As Date = Now.AddSeconds(seconds)
+        Do
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop Until (Not frm.bwkAcquireUsers.IsBusy AndAlso Not frm.bwkUpdateUsers.IsBusy AndAlso answers.Count = 0) OrElse Now > until
+        Application.DoEvents()
+    End Sub
+
+    Friend Function Users(ByVal frm As frmBulkADUsers) As DataTable
+        Return CType(Field(frm, "dtUsers"), DataTable)
+    End Function
+End Module

@@ -14,17 +14,22 @@ Friend Module Program
 
     Private ReadOnly answers As New List(Of KeyValuePair(Of String, Action(Of Form)))
     Private ReadOnly answered As New List(Of Form)
-    Private WithEvents watcher As New Timer With {.Interval = 100}
+    <ThreadStatic> Private watcher As Timer
 
     ''' <summary>
     ''' The next form whose type (or, for message boxes, caption) is named gets the action once it shows.
     ''' </summary>
     Friend Sub Answer(ByVal formName As String, ByVal action As Action(Of Form))
         answers.Add(New KeyValuePair(Of String, Action(Of Form))(formName, action))
-        watcher.Start()
+        ' Timers tick on the thread that made them, and each test may run on another thread.
+        If watcher Is Nothing Then
+            watcher = New Timer With {.Interval = 100}
+            AddHandler watcher.Tick, AddressOf watcher_Tick
+            watcher.Start()
+        End If
     End Sub
 
-    Private Sub watcher_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles watcher.Tick
+    Private Sub watcher_Tick(ByVal sender As Object, ByVal e As EventArgs)
         For Each f As Form In New ArrayList(Application.OpenForms)
             If answered.Contains(f) OrElse Not f.Visible Then Continue For
             For Each a As KeyValuePair(Of String, Action(Of Form)) In answers
@@ -38,9 +43,26 @@ Friend Module Program
         Next
     End Sub
 
-    ''' <summary>Clicks the named button of a form, found among all its controls.</summary>
+    ''' <summary>
+    ''' Clicks the named button of a form, found among all its controls, once the current message
+    ''' is handled, so that a dialog the click opens can be answered in turn.
+    ''' </summary>
     Friend Sub Click(ByVal f As Form, ByVal buttonName As String)
-        CType(f.Controls.Find(buttonName, True)(0), Button).PerformClick()
+        Dim b As Button = CType(f.Controls.Find(buttonName, True)(0), Button)
+        f.BeginInvoke(New MethodInvoker(AddressOf b.PerformClick))
+    End Sub
+
+    ''' <summary>Clicks the named button as soon as it is enabled.</summary>
+    Friend Sub ClickWhenEnabled(ByVal f As Form, ByVal buttonName As String)
+        Dim b As Button = CType(f.Controls.Find(buttonName, True)(0), Button)
+        Dim poll As New Timer With {.Interval = 200}
+        AddHandler poll.Tick, Sub()
+                                  If b.Enabled Then
+                                      poll.Stop()
+                                      b.PerformClick()
+                                  End If
+                              End Sub
+        poll.Start()
     End Sub
 
     Friend Function Control(ByVal f As Form, ByVal name As String) As Control
@@ -54,7 +76,8 @@ Friend Module Program
     Friend Function Start(ByVal ParamArray args() As String) As frmBulkADUsers
         GetType(ApplicationServices.ConsoleApplicationBase).GetProperty("InternalCommandLine", BindingFlags.Instance Or BindingFlags.NonPublic) _
             .SetValue(Global.BulkADUsers.My.MyProject.Application, New ReadOnlyCollection(Of String)(args), Nothing)
-        Answer("frmRegister", Sub(f) Click(f, "bttnRegisterLater"))
+        ' The nag counts down before "Register Later" can be pressed.
+        Answer("frmRegister", Sub(f) ClickWhenEnabled(f, "bttnRegisterLater"))
         Dim frm As New frmBulkADUsers
         frm.Show()
         Application.DoEvents()

@@ -238,9 +238,10 @@ Namespace System.DirectoryServices.Internal
             End Try
         End Sub
 
-        ''' <summary>Connects and binds now (the bind check of NativeObject).</summary>
+        ''' <summary>Connects and binds afresh now (the bind check of NativeObject), so a password
+        ''' changed since the shared connection was opened is checked again.</summary>
         Public Sub EnsureBound()
-            Execute(Of Boolean)(Function(c) True)
+            Connect().Disconnect()
         End Sub
 
         ''' <summary>Runs an operation on the shared connection; LDAP failures become ADSI-style exceptions.</summary>

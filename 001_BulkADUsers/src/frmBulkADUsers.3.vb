@@ -188,6 +188,7 @@ Partial Public Class frmBulkADUsers
 
         setStatus("Running User Script...", picScript)
 
+        updateInfo = New UpdateUserInfo
         updateInfo.UpdateType = UpdateUserInfo.UpdateTypes.RunScript
         updateInfo.ScriptPath = scriptPath
 
@@ -469,7 +470,7 @@ Partial Public Class frmBulkADUsers
 
 
             updateInfo.Progress.ItemsProcessed += 1
-            If updateInfo.Progress.ItemsProcessed > updateInfo.Progress.PreviousPercentageComplete Then
+            If updateInfo.Progress.PercentageComplete > updateInfo.Progress.PreviousPercentageComplete Then
                 bwkUpdateUsers.ReportProgress(updateInfo.Progress.PercentageComplete, updateInfo.Progress)
                 updateInfo.Progress.ErrorBuffer = ""
             End If

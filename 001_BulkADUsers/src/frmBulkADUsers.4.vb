@@ -173,9 +173,6 @@ Partial Public Class frmBulkADUsers
                 template.Add(modTemp)
             Next
 
-
-            root.Dispose()
-
             ' The template list is empty only when UpdateAttributes is empty. In that case the
             ' user is neither modified nor added back to the grid.
             If template.Count > 0 Then 'at eat one object found
@@ -223,6 +220,7 @@ Partial Public Class frmBulkADUsers
             End If
 
         Next
+        root.Dispose()
         bmLog.Close()
         ' Marks the rebuilt rows as unchanged so they do not show up as pending edits.
         dtUsers.AcceptChanges()
@@ -464,9 +462,9 @@ Partial Public Class frmBulkADUsers
 
         'add the current logon credentials to the blacklist
         If Not adBinding.UserName Is Nothing Then
-            ' This name is added without lowercasing or prefix stripping, so it only matches when
-            ' it is already a lowercase sAMAccountName.
-            excludedUsers.Add(adBinding.UserName, "")
+            ' Lowercased like the lookups; without prefix stripping it only matches a plain
+            ' sAMAccountName.
+            If Not excludedUsers.ContainsKey(adBinding.UserName.ToLower) Then excludedUsers.Add(adBinding.UserName.ToLower, "")
         End If
     End Sub
 

@@ -111,10 +111,10 @@ Partial Public Class frmBulkADUsers
         Dim userList As String = getUsersInfo.UserList
         Dim excludedUserNames As String = ""
 
-        ' Entries are split on CR only, so with CR LF input each later entry starts with LF, which
-        ' Trim removes. For "alice\r\nbob\r\n" the parts are "alice", "\nbob" and "\n": three
-        ' items are counted, two lookups run and the blank one is still counted as processed.
-        Dim Users() As String = userList.Split(vbCr)
+        ' Entries are split on CR and on LF, so CR LF, CR-only and LF-only lines all work. For
+        ' "alice\r\nbob\r\n" the parts are "alice", "", "bob", "" and "": five items are counted,
+        ' two lookups run and the blank ones are still counted as processed.
+        Dim Users() As String = userList.Split(New Char() {vbCr, vbLf})
         getUsersInfo.Progress.TotalItemCount = Users.Length
 
         For Each userName As String In Users
@@ -190,6 +190,7 @@ Partial Public Class frmBulkADUsers
                 Dim moduleuser As New SyriVanADUser(member, adBinding)
                 Try
                     addUser(moduleuser)
+                    getUsersInfo.Progress.SucceededCount += 1
                 Catch ex As Exception
                     If ex.Message.StartsWith("Excluded") Then
                         ' Failures are recorded under the account's sAMAccountName read from the
@@ -538,6 +539,7 @@ Partial Public Class frmBulkADUsers
         If Me.UseFriendlyNamesInGridToolStripMenuItem.Checked = True Then
             showFriendlyNames(True)
         End If
+        showHideUserAttributes()
 
         Dim dgvColumn As DataGridViewColumn
 
@@ -578,7 +580,7 @@ Partial Public Class frmBulkADUsers
 
     Private Sub setDefaults()
         Me.ToolbarToolStripMenuItem.Checked = My.Settings.DisplayBulkPasswordControlToolbar
-        Me.PasswordToolStripMenuItem.Checked = My.Settings.DisplayBulkPasswordControlToolbar
+        Me.ToolStrip1.Visible = My.Settings.DisplayBulkPasswordControlToolbar
         Me.pnlControls.Visible = My.Settings.DisplayBulkPasswordChanger
         Me.PasswordToolStripMenuItem.Checked = My.Settings.DisplayBulkPasswordChanger
 

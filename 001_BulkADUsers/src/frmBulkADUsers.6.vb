@@ -453,6 +453,7 @@ Partial Public Class frmBulkADUsers
 
         results = New frmBulkModifyResults(adBinding)
         results.BulkModifyLogFile = bmLog.LogFilePath
+        results.DefaultLogFileFolder = My.Settings.BulkModifyLogsPath
         results.ShowDialog()
 
         ' Runs after the results dialog whatever each user's outcome, so the grid keeps the edited

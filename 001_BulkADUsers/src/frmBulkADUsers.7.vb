@@ -428,10 +428,12 @@ Partial Public Class frmBulkADUsers
         gvUsers.DataSource = dtUsers
         bindGrid()
         Dim displayResults As Boolean = True
-        ' Enable and disable results are hidden when DisplayResultsAfterAccountControl is off.
+        ' Enable and disable results are hidden when DisplayResultsAfterAccountControl is off, and
+        ' bulk modify results when DisplayResultsAfterBulkModify is off.
         ' Every other update type always shows results.
         If My.Settings.DisplayResultsAfterAccountControl = False And updateInfo.UpdateType = UpdateUserInfo.UpdateTypes.DisableUsers Then displayResults = False
         If My.Settings.DisplayResultsAfterAccountControl = False And updateInfo.UpdateType = UpdateUserInfo.UpdateTypes.EnableUsers Then displayResults = False
+        If My.Settings.DisplayResultsAfterBulkModify = False And updateInfo.UpdateType = UpdateUserInfo.UpdateTypes.BulkModify Then displayResults = False
         If displayResults And Not updateInfo.LogFilePath = "" Then
             Dim resultsDlg As New frmBulkModifyResults(Me.adBinding)
             resultsDlg.BulkModifyLogFile = updateInfo.LogFilePath

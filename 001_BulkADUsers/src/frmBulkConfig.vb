@@ -18,9 +18,9 @@ Public Class frmBulkConfig
     Private Sub bttnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bttnOK.Click
         Dim pth As String = ""
         Try
-            ' Lowercasing lets the %mydocuments% token match in any case; the expanded path is
-            ' used only for the existence check below.
-            pth = txtPath.Text.ToLower().Replace("%mydocuments%", My.Computer.FileSystem.SpecialDirectories.MyDocuments)
+            ' The %mydocuments% token matches in any case; the expanded path is used only for the
+            ' existence check below.
+            pth = Replace(txtPath.Text, "%mydocuments%", My.Computer.FileSystem.SpecialDirectories.MyDocuments, , , CompareMethod.Text)
         Catch ex As Exception
             pth = txtPath.Text
         End Try
@@ -34,6 +34,7 @@ Public Class frmBulkConfig
             My.Settings.BulkModifyAutoRefresh = chkAutoRefresh.Checked
             ' MaxLength 1 limits this to one character, but an empty value is still saved.
             My.Settings.MultiValuedAttributeSeparator = txtMVSep.Text
+            My.Settings.Save()
             Me.Close()
         Else
             MessageBox.Show("Error verifying the selected folder.  Please check that the folder exists.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Hand)

@@ -86,21 +86,21 @@ Public Class frmCSVUpdate
 
             Dim fullDir As String = System.IO.Path.GetDirectoryName(fullPath)
             Dim strFileName As String = System.IO.Path.GetFileName(fullPath)
-            Dim csvConn As New OleDb.OleDbConnection
-            Dim csvComm As New OleDb.OleDbCommand
-            Dim csvAdap As New OleDb.OleDbDataAdapter
             Dim csvData As New DataTable
-
-            ' The Jet text driver takes the folder as Data Source and the file name as the table.
-            ' HDR=Yes turns the first row into column names.
-            csvConn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & fullDir & ";Extended Properties='text;HDR=Yes;FMT=Delimited;'"
-            ' Brackets let a file name containing dots or spaces be used as a table name.
-            csvComm.CommandText = "SELECT * FROM [" & strFileName & "]"
-            csvComm.Connection = csvConn
-
-            csvAdap.SelectCommand = csvComm
-
             Try
+                Dim csvConn As New OleDb.OleDbConnection
+                Dim csvComm As New OleDb.OleDbCommand
+                Dim csvAdap As New OleDb.OleDbDataAdapter
+
+                ' The Jet text driver takes the folder as Data Source and the file name as the table.
+                ' HDR=Yes turns the first row into column names.
+                csvConn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & fullDir & ";Extended Properties='text;HDR=Yes;FMT=Delimited;'"
+                ' Brackets let a file name containing dots or spaces be used as a table name.
+                csvComm.CommandText = "SELECT * FROM [" & strFileName & "]"
+                csvComm.Connection = csvConn
+
+                csvAdap.SelectCommand = csvComm
+
                 csvAdap.Fill(csvData)
             Catch ex As Exception
                 MessageBox.Show("Error loading CSV File:" & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)

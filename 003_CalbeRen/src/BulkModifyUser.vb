@@ -161,7 +161,7 @@ Public Class BulkModifyUser
                                     r.Result = BulkModifyResult.ResultType.Warning
                                     r.Detail = "Error copying values to msRASSavedFramedRoute attribute: " & ex.Message
                                 End Try
-                            Case "msradiusframedipaddres"
+                            Case "msradiusframedipaddress"
                                 Try
                                     copyAttributeValues(r.AttributeName, "msRASSavedFramedIPAddress", BulkModifyTemplate.FrameworkTypes.Int32)
                                 Catch ex As Exception

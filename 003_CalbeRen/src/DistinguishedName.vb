@@ -130,7 +130,7 @@ Public Class DistinguishedName
             Dim u As SyriVanADUser = Nothing
 
             Try
-                u = New SyriVanADUser("LDAP://" + Me.ADBinding.LDAPBaseBind.ToString + "/" + Me.txtDN.Text, ADBinding)
+                u = New SyriVanADUser(Me.ADBinding.LDAPBaseBind.ToString + "/" + Me.txtDN.Text, ADBinding)
                 _dn = u.Properties("distinguishedName").Value
             Catch ex As Exception
                 'check if value provided is a unique user

@@ -859,7 +859,7 @@ Partial Public Class frmBulkModify
             'If Use local Path enabled add the appropriate template to the collection
             If chkTSLocalPath.Checked = True Then
 
-                newTemplate = New BulkModifyTemplate("TerminalServicesHomeDirectory", txtTSHomeFolder.Text, _
+                newTemplate = New BulkModifyTemplate("TerminalServicesHomeDirectory", txtTSLocalPath.Text, _
                                                         BulkModifyTemplate.FrameworkTypes.String, _
                                                         BulkModifyTemplate.ModifyModes.Replace, True)
                 BulkModifyTemplates.Add(newTemplate)

@@ -156,8 +156,7 @@ Public Class frmBulkModifyResults
         ' parses Date with the current culture.
         modDate = CDate(logNode.Attributes("Date").Value)
         modUser = logNode.Attributes("User").Value
-        modComputer = lblComputer.Text.Substring(0, lblComputer.Text.IndexOf(":") + 1) & " " & _
-            logNode.Attributes("Computer").Value
+        modComputer = logNode.Attributes("Computer").Value
 
         'Counts
         xpathSuccess = "/SyriVanBulkModifyLog/UserMod/Attribute[@Result=""" & _
@@ -748,7 +747,7 @@ Public Class frmBulkModifyResults
                 'Verify we got the correct user (by GUID)
                 If user.Guid <> userGUID Then
                     'If not, try GUID
-                    user = New SyriVanUserTools.SyriVanADUser(userGUID.ToString, ADBinding)
+                    user = New SyriVanUserTools.SyriVanADUser(userGUID, ADBinding)
                 End If
             Catch ex As Exception
                 'If DN failed, try GUID

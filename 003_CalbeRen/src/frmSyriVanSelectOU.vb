@@ -6,7 +6,7 @@ Public Class frmSyriVanSelectOU
     Private _selectedOU As String = ""
     Private _scope As DirectoryServices.SearchScope = DirectoryServices.SearchScope.Subtree
     Private _canSelectDomain As Boolean = True
-    Private _selected As ArrayList
+    Private _selected As New ArrayList
     Private rootDE As DirectoryServices.DirectoryEntry
     Dim isDisable As Boolean = False
     Public ADBinding As SyriVanLDAPBinding

@@ -34,4 +34,38 @@ Public Class ConnectJobTests
             Assert.Equal("Connected to: LDAP://" & Server, frm.tsDomain.Text)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub StartWithAPortBindsThroughIt()
+        Using frm As frmBulkADUsers = Start("-s", Server, "-port", "389", "-u", Admin, "-p", AdminPassword, "-root", Root)
+            Assert.Equal("Connected to: LDAP://" & Server & ":389/" & Root, frm.tsDomain.Text)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' File > Connect over a loaded grid: "No" keeps grid and connection, "Yes" clears the grid
+    ''' and the dialog's connection replaces the old one.
+    ''' </summary>
+    <Fact>
+    Public Sub ConnectMenuAsksBeforeClearingTheGridThenRebinds()
+        Using frm As frmBulkADUsers = StartConnected()
+            Answer("frmFromList", Sub(d)
+                                      Control(d, "txtUserList").Text = "jdoe"
+                                      Click(d, "bttnOK")
+                                  End Sub)
+            Run(frm, "FromListToolStripMenuItem_Click", Nothing, Nothing)
+            WaitIdle(frm)
+            For Each yes As Boolean In New Boolean() {False, True}
+                Answer("Change Connection", Sub(box) box.Controls.OfType(Of Button).First(Function(b) b.Text = If(yes, "Yes", "No")).PerformClick())
+                If yes Then Answer("frmSyriVanADConnect", Sub(dlg)
+                                                             Control(dlg, "cboDomain").Text = "127.0.0.1"
+                                                             Click(dlg, "OK_Button")
+                                                         End Sub)
+                Run(frm, "ConnectToolStripMenuItem_Click", Nothing, Nothing)
+                WaitIdle(frm)
+                Assert.Equal(If(yes, 0, 1), Users(frm).Rows.Count)
+                Assert.Equal("Connected to: LDAP://" & If(yes, "127.0.0.1", Server) & "/" & Root, frm.tsDomain.Text)
+            Next
+        End Using
+    End Sub
 End Class

@@ -166,10 +166,7 @@ Public Class AccountJobTests
                 settings.BulkModifyLogsPath = folder
                 load(frm, "cwhite", "fblack")
                 For Each disable As Boolean In New Boolean() {True, False}
-                    Dim shown As Func(Of String) = closeNext("frmBulkModifyResults", Function(d)
-                                                                                     Application.DoEvents()
-                                                                                     Return CType(d, frmBulkModifyResults).BulkModifyLogFile
-                                                                                 End Function)
+                    Dim shown As Func(Of String) = closeNext("frmBulkModifyResults", Function(d) CType(d, frmBulkModifyResults).BulkModifyLogFile)
                     Run(frm, If(disable, "bttnDisableAccounts_Click", "bttnEnableAccounts_Click"), Nothing, Nothing)
                     WaitIdle(frm)
                     Dim log As String = IO.Directory.GetFiles(folder).OrderBy(Function(f) f).Last()
@@ -218,6 +215,10 @@ Public Class AccountJobTests
             Try
                 settings.BulkModifyLogsPath = folder
                 load(frm, "dgreen")
+                ' Closed by its close box (neither OK nor Cancel), the picker moves nothing.
+                Answer("frmSyriVanSelectOU", Sub(d) d.Close())
+                Run(frm, "MoveUsersToolStripMenuItem_Click", Nothing, Nothing)
+                Assert.False(frm.bwkUpdateUsers.IsBusy)
                 Dim tree As TreeView = Nothing
                 Dim picker As Form = Nothing
                 Answer("frmSyriVanSelectOU", Sub(d)
@@ -245,18 +246,6 @@ Public Class AccountJobTests
                 IO.Directory.Delete(folder, True)
                 restore(frm, "dgreen", Sales, 512)
             End Try
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub MoveDoesNothingWhenThePickerIsClosed()
-        Using frm As frmBulkADUsers = StartConnected()
-            load(frm, "dgreen")
-            ' Closed by its close box, neither OK nor Cancel.
-            Answer("frmSyriVanSelectOU", Sub(d) d.Close())
-            Run(frm, "MoveUsersToolStripMenuItem_Click", Nothing, Nothing)
-            Assert.False(frm.bwkUpdateUsers.IsBusy)
-            Assert.Equal(Base & "CN=David Green," & Sales, Users(frm).Rows(0)("ADsPath"))
         End Using
     End Sub
 End Class

@@ -22,17 +22,15 @@ Public Class BulkModifyJobTests
         End Using
     End Function
 
-    ''' <summary>Runs the test on the accounts loaded through From List, with logs in a temp folder, and puts every attribute and setting back.</summary>
-    Private Sub withUsers(ByVal test As Action)
+    ''' <summary>Puts logs in a temp folder; the action given back restores every attribute and setting.</summary>
+    Private Function keep() As Action
         Dim saved As Object()() = Enumerable.Range(0, 3 * attributes.Length).Select(Function(k) values(k \ attributes.Length, attributes(k Mod attributes.Length))).ToArray
         Dim logsPath As String = settings.BulkModifyLogsPath
         Dim properties As Xml.XmlDocument = settings.PropertiesToLoad
         folder = IO.Path.Combine(IO.Path.GetTempPath(), "BulkModifyLogs" & Guid.NewGuid.ToString("N"))
         IO.Directory.CreateDirectory(folder)
-        Try
-            settings.BulkModifyLogsPath = folder
-            test()
-        Finally
+        settings.BulkModifyLogsPath = folder
+        Return Sub()
             settings.BulkModifyLogsPath = logsPath
             settings.PropertiesToLoad = properties
             IO.Directory.Delete(folder, True)
@@ -44,15 +42,15 @@ Public Class BulkModifyJobTests
                     e.CommitChanges()
                 End Using
             Next
-        End Try
-    End Sub
+        End Sub
+    End Function
 
     Private Function start() As frmBulkADUsers
         Dim frm As frmBulkADUsers = StartConnected()
         Answer("frmFromList", Sub(d)
-                                  Control(d, "txtUserList").Text = String.Join(vbCrLf, names)
-                                  Click(d, "bttnOK")
-                              End Sub)
+            Control(d, "txtUserList").Text = String.Join(vbCrLf, names)
+            Click(d, "bttnOK")
+        End Sub)
         Run(frm, "FromListToolStripMenuItem_Click", Nothing, Nothing)
         WaitIdle(frm)
         Assert.Equal(3, Users(frm).Rows.Count)
@@ -71,10 +69,10 @@ Public Class BulkModifyJobTests
     Private Shared Sub whenDone(ByVal done As Func(Of Boolean), ByVal action As Action)
         Dim poll As New Timer With {.Interval = 200}
         AddHandler poll.Tick, Sub()
-                                  If Not done() Then Exit Sub
-                                  poll.Stop()
-                                  action()
-                              End Sub
+            If Not done() Then Exit Sub
+            poll.Stop()
+            action()
+        End Sub
         poll.Start()
     End Sub
 
@@ -83,7 +81,7 @@ Public Class BulkModifyJobTests
         Answer("frmBulkModify", Sub(f) whenDone(Function() Not busy(f, "bwkSchema") And Not busy(f, "bwkPrimaryGroupList"), Sub() fill(f)))
     End Sub
 
-    ''' <summary>Answers the next results dialog once its log is read: hands it over, then closes it unless told otherwise.</summary>
+    ''' <summary>Answers the next results dialog with the action once its log is read.</summary>
     Private Shared Sub results(ByVal caption As String, ByVal read As Action(Of frmBulkModifyResults))
         Answer(caption, Sub(r) whenDone(Function() Not busy(r, "bwkLoad"), Sub() read(CType(r, frmBulkModifyResults))))
     End Sub
@@ -92,10 +90,10 @@ Public Class BulkModifyJobTests
     Private Shared Sub rollback(ByVal r As frmBulkModifyResults, ByVal read As Action(Of frmBulkModifyResults))
         Answer("Rollback", Sub(box) box.Close())
         results("Rollback Results", Sub(rr)
-                                        read(rr)
-                                        rr.Close()
-                                        r.Close()
-                                    End Sub)
+            read(rr)
+            rr.Close()
+            r.Close()
+        End Sub)
         Click(r, "bttnRollback")
     End Sub
 
@@ -105,154 +103,166 @@ Public Class BulkModifyJobTests
 
     <Fact>
     Public Sub BulkModifyWritesEachTabToEveryUserAndLogsIt()
-        withUsers(Sub()
-                      Using frm As frmBulkADUsers = start()
-                          Dim hours As Byte() = Nothing, verified As Boolean, log As String = Nothing, summary As String = Nothing
-                          bulkModify(Sub(f)
-                                         ctl(f, "svsDescription").ModifyMode = BulkModifyTemplate.ModifyModes.Replace
-                                         ctl(f, "svsDescription").Value = "Account of <attr>sAMAccountName</attr>"
-                                         ctl(f, "svsDisplayName").ModifyMode = BulkModifyTemplate.ModifyModes.Replace
-                                         GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.NonPublic Or BindingFlags.Instance) _
-                                             .Invoke(ctl(f, "lnkDisplayName_LastNameFirstName"), New Object() {New LinkLabelLinkClickedEventArgs(Nothing)})
-                                         ' The logon hours grid opens with every hour allowed; Sunday and Saturday are denied.
-                                         ctl(f, "TabC").SelectedTab = ctl(f, "tabLogonHours")
-                                         ctl(f, "chkLogonHoursEnabled").Checked = True
-                                         ctl(f, "bttnSunday").PerformClick()
-                                         ctl(f, "bttnSaturday").PerformClick()
-                                         hours = ctl(f, "LogonHours1").LogonHours
-                                         ctl(f, "chkEnableAssignStaticIP").Checked = True
-                                         ctl(f, "chkAssignStaticIP").Checked = True
-                                         ctl(f, "IpAddress1").ipAddress = "192.168.1.200"
-                                         ctl(f, "chkTSLocalPath").Checked = True
-                                         ctl(f, "txtTSLocalPath").Text = "C:\Home\<attr>sAMAccountName</attr>"
-                                         ' The manager's full DN is checked in the background before OK.
-                                         ctl(f, "TabC").SelectedTab = ctl(f, "tabOrganization")
-                                         Dim manager As Object = ctl(f, "dnManager")
-                                         manager.ModifyMode = BulkModifyTemplate.ModifyModes.Replace
-                                         manager.DistinguishedName = "CN=John Doe,OU=Staff," & Root
-                                         ctl(manager, "bttnCheckDN").PerformClick()
-                                         whenDone(Function() Not busy(manager, "BackgroundWorker1"), Sub()
-                                                                                                        verified = manager.IsVerified
-                                                                                                        Click(f, "bttnOK")
-                                                                                                    End Sub)
-                                     End Sub)
-                          results("frmBulkModifyResults", Sub(r)
-                                                              log = r.BulkModifyLogFile
-                                                              summary = text(r, "lblNumUsers") & " " & text(r, "lblComputer")
-                                                              r.Close()
-                                                          End Sub)
-                          Run(frm, "bttnBulkModify_Click", Nothing, Nothing)
-                          WaitIdle(frm)
-                          Assert.True(verified)
-                          Assert.Equal("Number Of Users: 3 Computer:" & Environment.MachineName, summary)
-                          For i As Integer = 0 To 2
-                              Assert.Equal("Account of " & names(i), values(i, "description").Single)
-                              Assert.Equal(hours, values(i, "logonHours").Single)
-                              Assert.Equal("CN=John Doe,OU=Staff," & Root, values(i, "manager").Single)
-                              ' 192.168.1.200 as a signed integer, also kept as the saved address.
-                              Assert.Equal(-1062731320, values(i, "msRASSavedFramedIPAddress").Single)
-                          Next
-                          Assert.Equal("Smith, Alice", values(0, "displayName").Single)
-                          Assert.Equal(120, hours.Sum(Function(b) Convert.ToString(b, 2).Count(Function(c) c = "1"c)))
-                          ' Terminal services attributes stop at the stand-in, which the log reports.
-                          Dim xml As String = IO.File.ReadAllText(log)
-                          Assert.Contains("<Value>C:\Home\gking</Value>", xml)
-                          Assert.Contains("TsUserEx.dll is required", xml)
-                      End Using
-                  End Sub)
+        Dim restore As Action = keep()
+        Try
+            Using frm As frmBulkADUsers = start()
+                Dim hours As Byte() = Nothing, verified As Boolean, log As String = Nothing, summary As String = Nothing
+                bulkModify(Sub(f)
+                    ctl(f, "svsDescription").ModifyMode = BulkModifyTemplate.ModifyModes.Replace
+                    ctl(f, "svsDescription").Value = "Account of <attr>sAMAccountName</attr>"
+                    ctl(f, "svsDisplayName").ModifyMode = BulkModifyTemplate.ModifyModes.Replace
+                    GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.NonPublic Or BindingFlags.Instance) _
+                        .Invoke(ctl(f, "lnkDisplayName_LastNameFirstName"), New Object() {New LinkLabelLinkClickedEventArgs(Nothing)})
+                    ' The logon hours grid opens with every hour allowed; Sunday and Saturday are denied.
+                    ctl(f, "TabC").SelectedTab = ctl(f, "tabLogonHours")
+                    ctl(f, "chkLogonHoursEnabled").Checked = True
+                    ctl(f, "bttnSunday").PerformClick()
+                    ctl(f, "bttnSaturday").PerformClick()
+                    hours = ctl(f, "LogonHours1").LogonHours
+                    ctl(f, "chkEnableAssignStaticIP").Checked = True
+                    ctl(f, "chkAssignStaticIP").Checked = True
+                    ctl(f, "IpAddress1").ipAddress = "192.168.1.200"
+                    ctl(f, "chkTSLocalPath").Checked = True
+                    ctl(f, "txtTSLocalPath").Text = "C:\Home\<attr>sAMAccountName</attr>"
+                    ' The manager's full DN is checked in the background before OK.
+                    ctl(f, "TabC").SelectedTab = ctl(f, "tabOrganization")
+                    Dim manager As Object = ctl(f, "dnManager")
+                    manager.ModifyMode = BulkModifyTemplate.ModifyModes.Replace
+                    manager.DistinguishedName = "CN=John Doe,OU=Staff," & Root
+                    ctl(manager, "bttnCheckDN").PerformClick()
+                    whenDone(Function() Not busy(manager, "BackgroundWorker1"), Sub()
+                        verified = manager.IsVerified
+                        Click(f, "bttnOK")
+                    End Sub)
+                End Sub)
+                results("frmBulkModifyResults", Sub(r)
+                    log = r.BulkModifyLogFile
+                    summary = text(r, "lblNumUsers") & " " & text(r, "lblComputer")
+                    r.Close()
+                End Sub)
+                Run(frm, "bttnBulkModify_Click", Nothing, Nothing)
+                WaitIdle(frm)
+                Assert.True(verified)
+                Assert.Equal("Number Of Users: 3 Computer:" & Environment.MachineName, summary)
+                For i As Integer = 0 To 2
+                    Assert.Equal("Account of " & names(i), values(i, "description").Single)
+                    Assert.Equal(hours, values(i, "logonHours").Single)
+                    Assert.Equal("CN=John Doe,OU=Staff," & Root, values(i, "manager").Single)
+                    ' 192.168.1.200 as a signed integer, also kept as the saved address.
+                    Assert.Equal(-1062731320, values(i, "msRASSavedFramedIPAddress").Single)
+                Next
+                Assert.Equal("Smith, Alice", values(0, "displayName").Single)
+                Assert.Equal(120, hours.Sum(Function(b) Convert.ToString(b, 2).Count(Function(c) c = "1"c)))
+                ' Terminal services attributes stop at the stand-in, which the log reports.
+                Dim xml As String = IO.File.ReadAllText(log)
+                Assert.Contains("<Value>C:\Home\gking</Value>", xml)
+                Assert.Contains("TsUserEx.dll is required", xml)
+            End Using
+        Finally
+            restore()
+        End Try
     End Sub
 
     <Fact>
     Public Sub RollbackPutsBackOldValuesFromTheLogAndItsDataZip()
-        withUsers(Sub()
-                      Dim photo(1999) As Byte
-                      Call New Random().NextBytes(photo)
-                      Using e As DirectoryEntry = entry(0)
-                          e.Properties("thumbnailPhoto").Value = photo
-                          e.CommitChanges()
-                      End Using
-                      Using frm As frmBulkADUsers = start()
-                          Dim log As String = Nothing, summary As String = Nothing
-                          bulkModify(Sub(f)
-                                         ctl(f, "TabC").SelectedTab = ctl(f, "tabOther")
-                                         ctl(f, "cboADProperties").SelectedItem = "thumbnailPhoto"
-                                         ctl(f, "OctetString1").ModifyMode = BulkModifyTemplate.ModifyModes.Clear
-                                         Click(f, "bttnOK")
-                                     End Sub)
-                          results("frmBulkModifyResults", Sub(r)
-                                                              log = r.BulkModifyLogFile
-                                                              r.Close()
-                                                          End Sub)
-                          Run(frm, "bttnBulkModify_Click", Nothing, Nothing)
-                          WaitIdle(frm)
-                          Assert.Empty(values(0, "thumbnailPhoto"))
-                          ' Values over 1 KB are kept in a zip beside the log.
-                          Assert.True(IO.File.Exists(log.Substring(0, log.Length - 4) & "_data"))
+        Dim restore As Action = keep()
+        Try
+            Dim photo(1999) As Byte
+            Call New Random().NextBytes(photo)
+            Using e As DirectoryEntry = entry(0)
+                e.Properties("thumbnailPhoto").Value = photo
+                e.CommitChanges()
+            End Using
+            Using frm As frmBulkADUsers = start()
+                Dim log As String = Nothing, summary As String = Nothing
+                bulkModify(Sub(f)
+                    ctl(f, "TabC").SelectedTab = ctl(f, "tabOther")
+                    ctl(f, "cboADProperties").SelectedItem = "thumbnailPhoto"
+                    ctl(f, "OctetString1").ModifyMode = BulkModifyTemplate.ModifyModes.Clear
+                    Click(f, "bttnOK")
+                End Sub)
+                results("frmBulkModifyResults", Sub(r)
+                    log = r.BulkModifyLogFile
+                    r.Close()
+                End Sub)
+                Run(frm, "bttnBulkModify_Click", Nothing, Nothing)
+                WaitIdle(frm)
+                Assert.Empty(values(0, "thumbnailPhoto"))
+                ' Values over 1 KB are kept in a zip beside the log.
+                Assert.True(IO.File.Exists(log.Substring(0, log.Length - 4) & "_data"))
 
-                          results("frmBulkModifyResults", Sub(r)
-                                                              r.BulkModifyLogFile = log
-                                                              whenDone(Function() Not busy(r, "bwkLoad"), Sub() rollback(r, Sub(rr) summary = text(rr, "lblNumUsers") & " " & text(rr, "lblSuccessful")))
-                                                          End Sub)
-                          Run(frm, "RollbackModificationsToolStripMenuItem_Click", Nothing, Nothing)
-                          WaitIdle(frm)
-                          Assert.Equal("Number Of Users: 1 Successful Modifications: 1", summary)
-                          Assert.Equal(photo, values(0, "thumbnailPhoto").Single)
-                          Assert.Single(IO.Directory.GetFiles(folder, "SyriVanRollbackLog*.xml"))
-                      End Using
-                  End Sub)
+                results("frmBulkModifyResults", Sub(r)
+                    r.BulkModifyLogFile = log
+                    whenDone(Function() Not busy(r, "bwkLoad"), Sub() rollback(r, Sub(rr) summary = text(rr, "lblNumUsers") & " " & text(rr, "lblSuccessful")))
+                End Sub)
+                Run(frm, "RollbackModificationsToolStripMenuItem_Click", Nothing, Nothing)
+                WaitIdle(frm)
+                Assert.Equal("Number Of Users: 1 Successful Modifications: 1", summary)
+                Assert.Equal(photo, values(0, "thumbnailPhoto").Single)
+                Assert.Single(IO.Directory.GetFiles(folder, "SyriVanRollbackLog*.xml"))
+            End Using
+        Finally
+            restore()
+        End Try
     End Sub
 
     <Fact>
     Public Sub RollbackFindsAUserByGuidWhenItsLoggedPathHoldsAnother()
-        withUsers(Sub()
-                      Using frm As frmBulkADUsers = start()
-                          Dim log As String = IO.Path.Combine(folder, "moved.xml")
-                          IO.File.WriteAllText(log, "<SyriVanBulkModifyLog Date=""" & Now.ToString & """ User=""u"" Computer=""c"">" &
-                              "<UserMod UserGUID=""" & Users(frm).Rows.Find("asmith")("GUID").ToString & """ Path=""LDAP://" & Server & "/" & dns(1) & Root & """ Num=""1"">" &
-                              "<Attribute Name=""description"" FrameworkType=""String"" Mode=""Replace"" Result=""Success"" Detail="""">" &
-                              "<OldValues><Value>Old text</Value></OldValues><NewValues/></Attribute></UserMod></SyriVanBulkModifyLog>")
-                          results("frmBulkModifyResults", Sub(r)
-                                                              r.BulkModifyLogFile = log
-                                                              whenDone(Function() Not busy(r, "bwkLoad"), Sub() rollback(r, Sub(rr) Exit Sub))
-                                                          End Sub)
-                          Run(frm, "RollbackModificationsToolStripMenuItem_Click", Nothing, Nothing)
-                          WaitIdle(frm)
-                          Assert.Equal("Old text", values(0, "description").Single)
-                          Assert.Empty(values(1, "description"))
-                      End Using
-                  End Sub)
+        Dim restore As Action = keep()
+        Try
+            Using frm As frmBulkADUsers = start()
+                Dim log As String = IO.Path.Combine(folder, "moved.xml")
+                IO.File.WriteAllText(log, "<SyriVanBulkModifyLog Date=""" & Now.ToString & """ User=""u"" Computer=""c"">" &
+                    "<UserMod UserGUID=""" & Users(frm).Rows.Find("asmith")("GUID").ToString & """ Path=""LDAP://" & Server & "/" & dns(1) & Root & """ Num=""1"">" &
+                    "<Attribute Name=""description"" FrameworkType=""String"" Mode=""Replace"" Result=""Success"" Detail="""">" &
+                    "<OldValues><Value>Old text</Value></OldValues><NewValues/></Attribute></UserMod></SyriVanBulkModifyLog>")
+                results("frmBulkModifyResults", Sub(r)
+                    r.BulkModifyLogFile = log
+                    whenDone(Function() Not busy(r, "bwkLoad"), Sub() rollback(r, Sub(rr) Exit Sub))
+                End Sub)
+                Run(frm, "RollbackModificationsToolStripMenuItem_Click", Nothing, Nothing)
+                WaitIdle(frm)
+                Assert.Equal("Old text", values(0, "description").Single)
+                Assert.Empty(values(1, "description"))
+            End Using
+        Finally
+            restore()
+        End Try
     End Sub
 
     <Fact>
     Public Sub GridEditsApplyAndRollBackAndCancelledEditsDoNot()
-        withUsers(Sub()
-                      Dim doc As New Xml.XmlDocument
-                      doc.LoadXml("<list><Item Key=""sn"" Value=""Last Name""/><Item Key=""otherTelephone"" Value=""Other Telephone""/></list>")
-                      settings.PropertiesToLoad = doc
-                      Using frm As frmBulkADUsers = start()
-                          Dim rows As DataTable = Users(frm), applied As String = Nothing
-                          Run(frm, "AllowModificationsToolStripMenuItem_Click", Nothing, Nothing)
-                          rows.Rows.Find("bjones")("sn") = ""
-                          rows.Rows.Find("asmith")("otherTelephone") = "111;222"
-                          results("frmBulkModifyResults", Sub(r)
-                                                              applied = String.Join(",", values(1, "sn")) & "|" & String.Join(",", values(0, "otherTelephone"))
-                                                              rollback(r, Sub(rr) Exit Sub)
-                                                          End Sub)
-                          Run(frm, "ApplyModificationsToolStripMenuItem_Click", Nothing, Nothing)
-                          WaitIdle(frm)
-                          Assert.Equal("|111,222", applied)
-                          Assert.Equal("Jones", values(1, "sn").Single)
-                          Assert.Empty(values(0, "otherTelephone"))
-                          ' A rollback from the results of a grid edit writes its log to the log folder too.
-                          Assert.Single(IO.Directory.GetFiles(folder, "SyriVanRollbackLog*.xml"))
+        Dim restore As Action = keep()
+        Try
+            Dim doc As New Xml.XmlDocument
+            doc.LoadXml("<list><Item Key=""sn"" Value=""Last Name""/><Item Key=""otherTelephone"" Value=""Other Telephone""/></list>")
+            settings.PropertiesToLoad = doc
+            Using frm As frmBulkADUsers = start()
+                Dim rows As DataTable = Users(frm), applied As String = Nothing
+                Run(frm, "AllowModificationsToolStripMenuItem_Click", Nothing, Nothing)
+                rows.Rows.Find("bjones")("sn") = ""
+                rows.Rows.Find("asmith")("otherTelephone") = "111;222"
+                results("frmBulkModifyResults", Sub(r)
+                    applied = String.Join(",", values(1, "sn")) & "|" & String.Join(",", values(0, "otherTelephone"))
+                    rollback(r, Sub(rr) Exit Sub)
+                End Sub)
+                Run(frm, "ApplyModificationsToolStripMenuItem_Click", Nothing, Nothing)
+                WaitIdle(frm)
+                Assert.Equal("|111,222", applied)
+                Assert.Equal("Jones", values(1, "sn").Single)
+                Assert.Empty(values(0, "otherTelephone"))
+                ' A rollback from the results of a grid edit writes its log to the log folder too.
+                Assert.Single(IO.Directory.GetFiles(folder, "SyriVanRollbackLog*.xml"))
 
-                          Run(frm, "AllowModificationsToolStripMenuItem_Click", Nothing, Nothing)
-                          rows.Rows.Find("gking")("sn") = "Other"
-                          Run(frm, "CancelModificationsToolStripMenuItem_Click", Nothing, Nothing)
-                          Assert.Equal("King", rows.Rows.Find("gking")("sn"))
-                          Assert.Equal(DataGridViewEditMode.EditProgrammatically, frm.gvUsers.EditMode)
-                          Assert.Equal("King", values(2, "sn").Single)
-                      End Using
-                  End Sub)
+                Run(frm, "AllowModificationsToolStripMenuItem_Click", Nothing, Nothing)
+                rows.Rows.Find("gking")("sn") = "Other"
+                Run(frm, "CancelModificationsToolStripMenuItem_Click", Nothing, Nothing)
+                Assert.Equal("King", rows.Rows.Find("gking")("sn"))
+                Assert.Equal(DataGridViewEditMode.EditProgrammatically, frm.gvUsers.EditMode)
+                Assert.Equal("King", values(2, "sn").Single)
+            End Using
+        Finally
+            restore()
+        End Try
     End Sub
 End Class

@@ -87,11 +87,12 @@ Public Class LoadUsersJobTests
     Public Sub OULoadsOneLevelOrTheWholeSubtree()
         Using frm As frmBulkADUsers = StartConnected()
             For Each scope As String In New String() {"optOneLevel", "optSubtree"}
-                load(frm, "FromOUToolStripMenuItem_Click", "frmSyriVanSelectOU", Sub(d)
-                                                                                    CType(Control(d, scope), RadioButton).Checked = True
-                                                                                    CType(Control(d, "TreeView1"), TreeView).Nodes(0).Nodes.Cast(Of TreeNode).First(Function(n) n.Text = "Staff").Checked = True
-                                                                                    Click(d, "bttnOK")
-                                                                                End Sub)
+                load(frm, "FromOUToolStripMenuItem_Click", "frmSyriVanSelectOU",
+                     Sub(d)
+                         CType(Control(d, scope), RadioButton).Checked = True
+                         CType(Control(d, "TreeView1"), TreeView).Nodes(0).Nodes.Cast(Of TreeNode).First(Function(n) n.Text = "Staff").Checked = True
+                         Click(d, "bttnOK")
+                     End Sub)
                 Assert.Contains("jdoe", names(frm))
                 Assert.Equal(scope = "optSubtree", Users(frm).Rows.Cast(Of DataRow).Any(Function(r) CStr(r("ADsPath")).Contains(",OU=Sales,")))
                 Run(frm, "ClearListToolStripMenuItem_Click", Nothing, Nothing)
@@ -102,10 +103,11 @@ Public Class LoadUsersJobTests
     <Fact>
     Public Sub QueryLoadsWhatItsFilterFinds()
         Using frm As frmBulkADUsers = StartConnected()
-            load(frm, "FromQueryToolStripMenuItem_Click", "frmSyriVanLDAPQuery", Sub(d)
-                                                                                  Control(d, "txtFilter").Text = "(&(objectCategory=person)(sn=Doe))"
-                                                                                  Click(d, "bttnOK")
-                                                                              End Sub)
+            load(frm, "FromQueryToolStripMenuItem_Click", "frmSyriVanLDAPQuery",
+                 Sub(d)
+                     Control(d, "txtFilter").Text = "(&(objectCategory=person)(sn=Doe))"
+                     Click(d, "bttnOK")
+                 End Sub)
             Assert.Equal({"jdoe"}, names(frm))
             Assert.Equal("Doe", Users(frm).Rows(0)("sn"))
         End Using
@@ -182,6 +184,12 @@ Public Class LoadUsersJobTests
     <Fact>
     Public Sub ViewTogglesApplyAtOnceAndAtTheNextStart()
         Dim keep() As Boolean = {settings.UseFriendlyNamesInGrid, settings.DisplayUserAttributesInGrid, settings.DisplayBulkPasswordControlToolbar, settings.DisplayBulkPasswordChanger}
+        Dim check As Action(Of frmBulkADUsers) = Sub(frm)
+                                                     Assert.Equal("UserName", frm.gvUsers.Columns("sAMAccountName").HeaderText)
+                                                     Assert.False(frm.gvUsers.Columns("sn").Visible)
+                                                     Assert.False(frm.ToolStrip1.Visible)
+                                                     Assert.False(frm.pnlControls.Visible)
+                                                 End Sub
         Try
             readSettings()
             Using frm As frmBulkADUsers = StartConnected()
@@ -190,16 +198,10 @@ Public Class LoadUsersJobTests
                 frm.ToolbarToolStripMenuItem.PerformClick()
                 frm.PasswordToolStripMenuItem.PerformClick()
                 loadList(frm, "jdoe")
-                Assert.Equal("UserName", frm.gvUsers.Columns("sAMAccountName").HeaderText)
-                Assert.False(frm.gvUsers.Columns("sn").Visible)
-                Assert.False(frm.ToolStrip1.Visible)
-                Assert.False(frm.pnlControls.Visible)
+                check(frm)
             End Using
             Using frm As frmBulkADUsers = StartConnected()
-                Assert.Equal("UserName", frm.gvUsers.Columns("sAMAccountName").HeaderText)
-                Assert.False(frm.gvUsers.Columns("sn").Visible)
-                Assert.False(frm.ToolStrip1.Visible)
-                Assert.False(frm.pnlControls.Visible)
+                check(frm)
             End Using
         Finally
             settings.UseFriendlyNamesInGrid = keep(0)

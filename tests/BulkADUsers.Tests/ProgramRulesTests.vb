@@ -56,13 +56,19 @@ Public Class ProgramRulesTests
     <Fact>
     Public Sub LogFileFolderExpandsMyDocumentsAndCreatesTheLastLevel()
         Dim name As String = "BulkLogs" & Guid.NewGuid.ToString("N")
-        Global.BulkADUsers.My.MySettings.Default.BulkModifyLogsPath = "%mydocuments%\" & name & "\"
-        Dim folder As String = Common.LogFileFolder(False)
-        Assert.True(IO.Directory.Exists(folder))
-        Assert.Equal(IO.Path.Combine(Global.BulkADUsers.My.MyProject.Computer.FileSystem.SpecialDirectories.MyDocuments, name), folder.Replace("\", "/"))
-        IO.Directory.Delete(folder)
-        Global.BulkADUsers.My.MySettings.Default.BulkModifyLogsPath = "/no-such-folder-" & name & "/logs"
-        Assert.Equal("", Common.LogFileFolder(False))
+        Dim settings As Global.BulkADUsers.My.MySettings = Global.BulkADUsers.My.MySettings.Default
+        Dim saved As String = settings.BulkModifyLogsPath
+        Try
+            settings.BulkModifyLogsPath = "%mydocuments%\" & name & "\"
+            Dim folder As String = Common.LogFileFolder(False)
+            Assert.True(IO.Directory.Exists(folder))
+            Assert.Equal(IO.Path.Combine(Global.BulkADUsers.My.MyProject.Computer.FileSystem.SpecialDirectories.MyDocuments, name), folder.Replace("\", "/"))
+            IO.Directory.Delete(folder)
+            settings.BulkModifyLogsPath = "/no-such-folder-" & name & "/logs"
+            Assert.Equal("", Common.LogFileFolder(False))
+        Finally
+            settings.BulkModifyLogsPath = saved
+        End Try
     End Sub
 
     <Fact>

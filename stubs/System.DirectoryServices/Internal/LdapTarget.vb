@@ -238,10 +238,13 @@ Namespace System.DirectoryServices.Internal
             End Try
         End Sub
 
-        ''' <summary>Connects and binds afresh now (the bind check of NativeObject), so a password
-        ''' changed since the shared connection was opened is checked again.</summary>
+        ''' <summary>Connects and binds now (the bind check of NativeObject). The shared connection is
+        ''' bound again, so a password changed since it was opened is checked again.</summary>
         Public Sub EnsureBound()
-            Connect().Disconnect()
+            Execute(Of Boolean)(Function(c)
+                                    If _bindName <> "" Then c.Bind(LdapConnection.Ldap_V3, _bindName, _password)
+                                    Return True
+                                End Function)
         End Sub
 
         ''' <summary>Runs an operation on the shared connection; LDAP failures become ADSI-style exceptions.</summary>

@@ -16,7 +16,7 @@ fi
 dotnet build BulkADUsers.slnx -nologo -v q
 [ -f stubs/samba/dc.sh ] && bash stubs/samba/dc.sh start
 bash stubs/Excel/register.sh
-export MONO_IOMAP=all PATH="$PWD/stubs/cscript:$PATH" ADSI_SERVER=localhost ADSI_USER=Administrator@corp.example ADSI_PASSWORD='P@ssw0rd1'
+export XDG_DATA_HOME="$(mktemp -d)" MONO_IOMAP=all PATH="$PWD/stubs/cscript:$PATH" ADSI_SERVER=localhost ADSI_USER=Administrator@corp.example ADSI_PASSWORD='P@ssw0rd1'
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
 passed=0; failed=0; status=0
 for dll in tests/*/bin/Debug/net48/*.Tests.dll; do

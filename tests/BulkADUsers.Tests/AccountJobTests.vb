@@ -76,8 +76,7 @@ Public Class AccountJobTests
 
     ''' <summary>
     ''' Under the runner the library's My.Application.Info names the VB runtime's folder, not the
-    ''' library's (a shadow copy, so words.txt is put beside it); this swaps it and gives the old
-    ''' value back.
+    ''' build folder with words.txt; this swaps it and gives the old value back.
     ''' </summary>
     Private Function libraryInfo(ByVal info As Object) As Object
         Dim app As Object = GetType(PasswordGenerator).Assembly.GetType("CalbeRen.My.MyProject").GetProperty("Application", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing, Nothing)
@@ -89,10 +88,7 @@ Public Class AccountJobTests
     <Fact>
     Public Sub ChangePasswordsGeneratesUniqueOnesFromTheMask()
         Dim mask As String = settings.GeneratePasswordMask
-        Dim library As Assembly = GetType(PasswordGenerator).Assembly
-        Dim words As String = IO.Path.Combine(IO.Path.GetDirectoryName(library.Location), "words.txt")
-        If Not IO.File.Exists(words) Then IO.File.Copy(IO.Path.Combine(IO.Path.GetDirectoryName(New Uri(library.CodeBase).LocalPath), "words.txt"), words)
-        Dim info As Object = libraryInfo(New ApplicationServices.AssemblyInfo(library))
+        Dim info As Object = libraryInfo(New ApplicationServices.AssemblyInfo(GetType(PasswordGenerator).Assembly))
         Using frm As frmBulkADUsers = StartConnected()
             Try
                 load(frm, "cwhite")

@@ -263,13 +263,14 @@ Public Class ToolsJobTests
         End Try
     End Sub
 
+    ''' <summary>While a worker runs the menu is off, so closing the window is what is refused.</summary>
     <Fact>
     Public Sub ExitIsRefusedWhileAWorkerIsBusy()
         Dim frm As frmBulkADUsers = startWithUsers("jdoe")
         Try
             Dim refused As Func(Of String) = message("WARNING")
             Run(frm, "RefreshToolStripMenuItem_Click", Nothing, Nothing)
-            Run(frm, "ExitToolStripMenuItem_Click", Nothing, Nothing)
+            frm.Close()
             Assert.StartsWith("Please wait for the current operation", refused())
             Assert.False(frm.IsDisposed)
             WaitIdle(frm)

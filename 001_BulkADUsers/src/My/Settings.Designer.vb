@@ -12,6 +12,16 @@ Namespace My
             End Get
         End Property
 
+        ''' <summary>
+        ''' Mono's settings provider saves every setting that was not assigned as blank, so all are
+        ''' assigned their own values first.
+        ''' </summary>
+        Private Sub MySettings_SettingsSaving(ByVal sender As Object, ByVal e As Global.System.ComponentModel.CancelEventArgs) Handles Me.SettingsSaving
+            For Each setting As Global.System.Configuration.SettingsProperty In Me.Properties
+                Me(setting.Name) = Me(setting.Name)
+            Next
+        End Sub
+
         <Global.System.Configuration.UserScopedSettingAttribute(),  _
          Global.System.Configuration.DefaultSettingValueAttribute("True")>  _
         Public Property BulkModifyAutoRefresh() As Boolean

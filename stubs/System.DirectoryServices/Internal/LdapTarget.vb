@@ -247,12 +247,16 @@ Namespace System.DirectoryServices.Internal
                                 End Function)
         End Sub
 
-        ''' <summary>Runs an operation on the shared connection; LDAP failures become ADSI-style exceptions.</summary>
+        ''' <summary>Runs an operation on the shared connection, one thread at a time (Novell's
+        ''' connection is not safe for several threads at once); LDAP failures become ADSI-style
+        ''' exceptions.</summary>
         Public Function Execute(Of T)(ByVal op As Func(Of LdapConnection, T)) As T
             For attempt As Integer = 0 To 1
                 Dim conn As LdapConnection = GetConnection()
                 Try
-                    Return op(conn)
+                    SyncLock conn
+                        Return op(conn)
+                    End SyncLock
                 Catch ex As LdapException When AdsErrors.IsConnectionLost(ex) AndAlso attempt = 0
                     Evict(conn)
                 Catch ex As LdapException

@@ -402,11 +402,10 @@ Namespace System.DirectoryServices
             End If
             If mods.Count = 0 Then Return
             Target.Modify(BaseDn(), mods.ToArray(), sdFlagsValue)
-            If changed IsNot Nothing Then
-                For Each pvc As PropertyValueCollection In changed
-                    pvc.AcceptChanges()
-                Next
-            End If
+            ' As ADSI: the cache is dropped, so the next read comes back typed by the schema.
+            _loaded = False
+            _readByName.Clear()
+            If _properties IsNot Nothing Then _properties.Reset()
             If writeSecurity Then _security = Nothing
         End Sub
 

@@ -27,18 +27,8 @@ Public Class AccountJobTests
         Return CStr(Users(frm).Rows.Find(name)("Status"))
     End Function
 
-    ''' <summary>Answers the next dialog of that name by closing it and gives back its text.</summary>
-    Private Function closeNext(ByVal formName As String, ByVal read As Func(Of Form, String)) As Func(Of String)
-        Dim text As String = Nothing
-        Answer(formName, Sub(d)
-                             text = read(d)
-                             d.Close()
-                         End Sub)
-        Return Function() text
-    End Function
-
     Private Function notification(ByVal caption As String) As Func(Of String)
-        Return closeNext(caption, Function(d) CType(d, frmNotification).NotificationIcon.ToString & " " & Control(d, "lblSucceeded").Text & " " & Control(d, "lblNoChange").Text)
+        Return CloseNext(caption, Function(d) CType(d, frmNotification).NotificationIcon.ToString & " " & Control(d, "lblSucceeded").Text & " " & Control(d, "lblNoChange").Text)
     End Function
 
     Private Function user(ByVal frm As frmBulkADUsers, ByVal name As String) As SyriVanADUser
@@ -162,7 +152,7 @@ Public Class AccountJobTests
                 settings.BulkModifyLogsPath = folder
                 load(frm, "cwhite", "fblack")
                 For Each disable As Boolean In New Boolean() {True, False}
-                    Dim shown As Func(Of String) = closeNext("frmBulkModifyResults", Function(d) CType(d, frmBulkModifyResults).BulkModifyLogFile)
+                    Dim shown As Func(Of String) = CloseNext("frmBulkModifyResults", Function(d) CType(d, frmBulkModifyResults).BulkModifyLogFile)
                     Run(frm, If(disable, "bttnDisableAccounts_Click", "bttnEnableAccounts_Click"), Nothing, Nothing)
                     WaitIdle(frm)
                     Dim log As String = IO.Directory.GetFiles(folder).OrderBy(Function(f) f).Last()
@@ -229,7 +219,7 @@ Public Class AccountJobTests
                                                 tree.SelectedNode = tree.Nodes(0).Nodes.Cast(Of TreeNode).First(Function(n) n.Text = "Moved")
                                                 Click(picker, "bttnOK")
                                             End Sub)
-                Dim shown As Func(Of String) = closeNext("frmBulkModifyResults", Function(d) CType(d, frmBulkModifyResults).BulkModifyLogFile)
+                Dim shown As Func(Of String) = CloseNext("frmBulkModifyResults", Function(d) CType(d, frmBulkModifyResults).BulkModifyLogFile)
                 Run(frm, "MoveUsersToolStripMenuItem_Click", Nothing, Nothing)
                 WaitIdle(frm)
                 Dim moved As String = Base & "CN=David Green,OU=Moved," & Root

@@ -57,33 +57,18 @@ Public Class BulkModifyJobTests
         Return frm
     End Function
 
-    Private Shared Function ctl(ByVal f As Control, ByVal name As String) As Object
-        Return f.Controls.Find(name, True)(0)
-    End Function
-
     Private Shared Function busy(ByVal o As Object, ByVal worker As String) As Boolean
         Return CType(Field(o, "_" & worker), ComponentModel.BackgroundWorker).IsBusy
     End Function
 
-    ''' <summary>Runs the action once done gives True, polling as the dialog's own messages run.</summary>
-    Private Shared Sub whenDone(ByVal done As Func(Of Boolean), ByVal action As Action)
-        Dim poll As New Timer With {.Interval = 200}
-        AddHandler poll.Tick, Sub()
-            If Not done() Then Exit Sub
-            poll.Stop()
-            action()
-        End Sub
-        poll.Start()
-    End Sub
-
     ''' <summary>Fills the bulk-modify dialog once its directory workers are done.</summary>
     Private Shared Sub bulkModify(ByVal fill As Action(Of Form))
-        Answer("frmBulkModify", Sub(f) whenDone(Function() Not busy(f, "bwkSchema") And Not busy(f, "bwkPrimaryGroupList"), Sub() fill(f)))
+        Answer("frmBulkModify", Sub(f) WhenDone(Function() Not busy(f, "bwkSchema") And Not busy(f, "bwkPrimaryGroupList"), Sub() fill(f)))
     End Sub
 
     ''' <summary>Answers the next results dialog with the action once its log is read.</summary>
     Private Shared Sub results(ByVal caption As String, ByVal read As Action(Of frmBulkModifyResults))
-        Answer(caption, Sub(r) whenDone(Function() Not busy(r, "bwkLoad"), Sub() read(CType(r, frmBulkModifyResults))))
+        Answer(caption, Sub(r) WhenDone(Function() Not busy(r, "bwkLoad"), Sub() read(CType(r, frmBulkModifyResults))))
     End Sub
 
     ''' <summary>Presses Rollback on a results dialog; the completion box and the rollback's own results are read and closed.</summary>
@@ -98,7 +83,7 @@ Public Class BulkModifyJobTests
     End Sub
 
     Private Shared Function text(ByVal r As Form, ByVal label As String) As String
-        Return CType(ctl(r, label), Control).Text
+        Return CType(Control(r, label), Control).Text
     End Function
 
     <Fact>
@@ -108,29 +93,29 @@ Public Class BulkModifyJobTests
             Using frm As frmBulkADUsers = start()
                 Dim hours As Byte() = Nothing, verified As Boolean, log As String = Nothing, summary As String = Nothing
                 bulkModify(Sub(f)
-                    ctl(f, "svsDescription").ModifyMode = BulkModifyTemplate.ModifyModes.Replace
-                    ctl(f, "svsDescription").Value = "Account of <attr>sAMAccountName</attr>"
-                    ctl(f, "svsDisplayName").ModifyMode = BulkModifyTemplate.ModifyModes.Replace
+                    Control(f, "svsDescription").ModifyMode = BulkModifyTemplate.ModifyModes.Replace
+                    Control(f, "svsDescription").Value = "Account of <attr>sAMAccountName</attr>"
+                    Control(f, "svsDisplayName").ModifyMode = BulkModifyTemplate.ModifyModes.Replace
                     GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.NonPublic Or BindingFlags.Instance) _
-                        .Invoke(ctl(f, "lnkDisplayName_LastNameFirstName"), New Object() {New LinkLabelLinkClickedEventArgs(Nothing)})
+                        .Invoke(Control(f, "lnkDisplayName_LastNameFirstName"), New Object() {New LinkLabelLinkClickedEventArgs(Nothing)})
                     ' The logon hours grid opens with every hour allowed; Sunday and Saturday are denied.
-                    ctl(f, "TabC").SelectedTab = ctl(f, "tabLogonHours")
-                    ctl(f, "chkLogonHoursEnabled").Checked = True
-                    ctl(f, "bttnSunday").PerformClick()
-                    ctl(f, "bttnSaturday").PerformClick()
-                    hours = ctl(f, "LogonHours1").LogonHours
-                    ctl(f, "chkEnableAssignStaticIP").Checked = True
-                    ctl(f, "chkAssignStaticIP").Checked = True
-                    ctl(f, "IpAddress1").ipAddress = "192.168.1.200"
-                    ctl(f, "chkTSLocalPath").Checked = True
-                    ctl(f, "txtTSLocalPath").Text = "C:\Home\<attr>sAMAccountName</attr>"
+                    Control(f, "TabC").SelectedTab = Control(f, "tabLogonHours")
+                    Control(f, "chkLogonHoursEnabled").Checked = True
+                    Control(f, "bttnSunday").PerformClick()
+                    Control(f, "bttnSaturday").PerformClick()
+                    hours = Control(f, "LogonHours1").LogonHours
+                    Control(f, "chkEnableAssignStaticIP").Checked = True
+                    Control(f, "chkAssignStaticIP").Checked = True
+                    Control(f, "IpAddress1").ipAddress = "192.168.1.200"
+                    Control(f, "chkTSLocalPath").Checked = True
+                    Control(f, "txtTSLocalPath").Text = "C:\Home\<attr>sAMAccountName</attr>"
                     ' The manager's full DN is checked in the background before OK.
-                    ctl(f, "TabC").SelectedTab = ctl(f, "tabOrganization")
-                    Dim manager As Object = ctl(f, "dnManager")
+                    Control(f, "TabC").SelectedTab = Control(f, "tabOrganization")
+                    Dim manager As Object = Control(f, "dnManager")
                     manager.ModifyMode = BulkModifyTemplate.ModifyModes.Replace
                     manager.DistinguishedName = "CN=John Doe,OU=Staff," & Root
-                    ctl(manager, "bttnCheckDN").PerformClick()
-                    whenDone(Function() Not busy(manager, "BackgroundWorker1"), Sub()
+                    Control(manager, "bttnCheckDN").PerformClick()
+                    WhenDone(Function() Not busy(manager, "BackgroundWorker1"), Sub()
                         verified = manager.IsVerified
                         Click(f, "bttnOK")
                     End Sub)
@@ -176,9 +161,9 @@ Public Class BulkModifyJobTests
             Using frm As frmBulkADUsers = start()
                 Dim log As String = Nothing, summary As String = Nothing
                 bulkModify(Sub(f)
-                    ctl(f, "TabC").SelectedTab = ctl(f, "tabOther")
-                    ctl(f, "cboADProperties").SelectedItem = "thumbnailPhoto"
-                    ctl(f, "OctetString1").ModifyMode = BulkModifyTemplate.ModifyModes.Clear
+                    Control(f, "TabC").SelectedTab = Control(f, "tabOther")
+                    Control(f, "cboADProperties").SelectedItem = "thumbnailPhoto"
+                    Control(f, "OctetString1").ModifyMode = BulkModifyTemplate.ModifyModes.Clear
                     Click(f, "bttnOK")
                 End Sub)
                 results("frmBulkModifyResults", Sub(r)
@@ -193,7 +178,7 @@ Public Class BulkModifyJobTests
 
                 results("frmBulkModifyResults", Sub(r)
                     r.BulkModifyLogFile = log
-                    whenDone(Function() Not busy(r, "bwkLoad"), Sub() rollback(r, Sub(rr) summary = text(rr, "lblNumUsers") & " " & text(rr, "lblSuccessful")))
+                    WhenDone(Function() Not busy(r, "bwkLoad"), Sub() rollback(r, Sub(rr) summary = text(rr, "lblNumUsers") & " " & text(rr, "lblSuccessful")))
                 End Sub)
                 Run(frm, "RollbackModificationsToolStripMenuItem_Click", Nothing, Nothing)
                 WaitIdle(frm)
@@ -218,7 +203,7 @@ Public Class BulkModifyJobTests
                     "<OldValues><Value>Old text</Value></OldValues><NewValues/></Attribute></UserMod></SyriVanBulkModifyLog>")
                 results("frmBulkModifyResults", Sub(r)
                     r.BulkModifyLogFile = log
-                    whenDone(Function() Not busy(r, "bwkLoad"), Sub() rollback(r, Sub(rr) Exit Sub))
+                    WhenDone(Function() Not busy(r, "bwkLoad"), Sub() rollback(r, Sub(rr) Exit Sub))
                 End Sub)
                 Run(frm, "RollbackModificationsToolStripMenuItem_Click", Nothing, Nothing)
                 WaitIdle(frm)

@@ -35,12 +35,7 @@ Public Class LoadUsersJobTests
 
     ''' <summary>The Error Log and Succeeded texts of the next notification, closing it.</summary>
     Private Function notification() As Func(Of String)
-        Dim text As String = Nothing
-        Answer("frmNotification", Sub(d)
-                                      text = Control(d, "txtErrorLog").Text & Control(d, "lblSucceeded").Text
-                                      d.Close()
-                                  End Sub)
-        Return Function() text
+        Return CloseNext("frmNotification", Function(d) Control(d, "txtErrorLog").Text & Control(d, "lblSucceeded").Text)
     End Function
 
     <Fact>
@@ -63,16 +58,13 @@ Public Class LoadUsersJobTests
                 load(frm, "FromGroupToolStripMenuItem_Click", "frmSyriVanADGroupPicker",
                      Sub(d)
                          Dim gv As DataGridView = CType(Control(d, "gvGroups"), DataGridView)
-                         Dim poll As New Timer With {.Interval = 100}
-                         AddHandler poll.Tick, Sub()
-                                                   If Control(d, "pnlProgress").Visible OrElse gv.Rows.Count = 0 Then Exit Sub
-                                                   poll.Stop()
-                                                   gv.ClearSelection()
-                                                   gv.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("colName").Value) = "Staff Group").Selected = True
-                                                   CType(Control(d, "chkNested"), CheckBox).Checked = nested
-                                                   Click(d, "bttnOK")
-                                               End Sub
-                         poll.Start()
+                         WhenDone(Function() Not (Control(d, "pnlProgress").Visible OrElse gv.Rows.Count = 0),
+                                  Sub()
+                                      gv.ClearSelection()
+                                      gv.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("colName").Value) = "Staff Group").Selected = True
+                                      CType(Control(d, "chkNested"), CheckBox).Checked = nested
+                                      Click(d, "bttnOK")
+                                  End Sub)
                      End Sub)
                 Assert.Contains("jdoe", names(frm))
                 Assert.Equal(nested, names(frm).Contains("dgreen"))

@@ -55,27 +55,46 @@ Friend Module Program
     ''' <summary>Clicks the named button as soon as it is enabled.</summary>
     Friend Sub ClickWhenEnabled(ByVal f As Form, ByVal buttonName As String)
         Dim b As Button = CType(f.Controls.Find(buttonName, True)(0), Button)
+        WhenDone(Function() b.Enabled, AddressOf b.PerformClick)
+    End Sub
+
+    ''' <summary>Runs the action once done gives True, polling as the dialogs' own messages run.</summary>
+    Friend Sub WhenDone(ByVal done As Func(Of Boolean), ByVal action As Action)
         Dim poll As New Timer With {.Interval = 200}
         AddHandler poll.Tick, Sub()
-                                  If b.Enabled Then
-                                      poll.Stop()
-                                      b.PerformClick()
-                                  End If
+                                  If Not done() Then Exit Sub
+                                  poll.Stop()
+                                  action()
                               End Sub
         poll.Start()
     End Sub
 
-    Friend Function Control(ByVal f As Form, ByVal name As String) As Control
+    ''' <summary>Answers the next dialog of that name by closing it and gives back what read takes from it.</summary>
+    Friend Function CloseNext(ByVal formName As String, ByVal read As Func(Of Form, String)) As Func(Of String)
+        Dim text As String = Nothing
+        Answer(formName, Sub(d)
+                             text = read(d)
+                             d.Close()
+                         End Sub)
+        Return Function() text
+    End Function
+
+    ''' <summary>A control found by name among all of f's controls, late-bound.</summary>
+    Friend Function Control(ByVal f As Control, ByVal name As String) As Object
         Return f.Controls.Find(name, True)(0)
     End Function
+
+    Friend Sub SetCommandLine(ByVal args() As String)
+        GetType(ApplicationServices.ConsoleApplicationBase).GetProperty("InternalCommandLine", BindingFlags.Instance Or BindingFlags.NonPublic) _
+            .SetValue(Global.BulkADUsers.My.MyProject.Application, New ReadOnlyCollection(Of String)(args), Nothing)
+    End Sub
 
     ''' <summary>
     ''' Starts the main form with the given command line, behind the registration nag ("Register
     ''' Later"), and waits until its Load has run.
     ''' </summary>
     Friend Function Start(ByVal ParamArray args() As String) As frmBulkADUsers
-        GetType(ApplicationServices.ConsoleApplicationBase).GetProperty("InternalCommandLine", BindingFlags.Instance Or BindingFlags.NonPublic) _
-            .SetValue(Global.BulkADUsers.My.MyProject.Application, New ReadOnlyCollection(Of String)(args), Nothing)
+        SetCommandLine(args)
         ' The nag counts down before "Register Later" can be pressed.
         Answer("frmRegister", Sub(f) ClickWhenEnabled(f, "bttnRegisterLater"))
         Dim frm As New frmBulkADUsers

@@ -6,8 +6,7 @@ Public Class ProgramRulesTests
     ''' shows, and its text is returned through usage.
     ''' </summary>
     Private Function parse(ByRef usage As String, ByVal ParamArray args() As String) As Object
-        GetType(ApplicationServices.ConsoleApplicationBase).GetProperty("InternalCommandLine", BindingFlags.Instance Or BindingFlags.NonPublic) _
-            .SetValue(Global.BulkADUsers.My.MyProject.Application, New ReadOnlyCollection(Of String)(args), Nothing)
+        SetCommandLine(args)
         Dim shown As String = Nothing
         Dim closer As New Timer With {.Interval = 200}
         AddHandler closer.Tick, Sub()
@@ -20,16 +19,12 @@ Public Class ProgramRulesTests
                                 End Sub
         closer.Start()
         Using frm As New frmBulkADUsers
-            parse = GetType(frmBulkADUsers).GetMethod("parseCommandLine", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, Nothing)
+            parse = Run(frm, "parseCommandLine")
         End Using
         closer.Stop()
         ' parseCommandLine calls Application.Exit after the usage box; this takes its quit message.
         Application.DoEvents()
         usage = shown
-    End Function
-
-    Private Function field(ByVal args As Object, ByVal name As String) As Object
-        Return args.GetType().GetField(name).GetValue(args)
     End Function
 
     <Fact>

@@ -36,12 +36,7 @@ Public Class ToolsJobTests
 
     ''' <summary>Answers the next message box of that caption by closing it and gives back its text.</summary>
     Private Function message(ByVal caption As String) As Func(Of String)
-        Dim text As String = Nothing
-        Answer(caption, Sub(box)
-                            text = CStr(Field(box, "msgbox_text"))
-                            box.Close()
-                        End Sub)
-        Return Function() text
+        Return CloseNext(caption, Function(box) CStr(Field(box, "msgbox_text")))
     End Function
 
     ''' <summary>Counts the forms of that type that show while the timer runs, closing each.</summary>
@@ -246,14 +241,11 @@ Public Class ToolsJobTests
                 Assert.Single(nag)
                 Dim labels() As String = Nothing
                 Answer("frmAbout", Sub(d)
-                                       Dim poll As New Timer With {.Interval = 100}
-                                       AddHandler poll.Tick, Sub()
-                                                                 If Control(d, "lblLatestVersion").Text.StartsWith("Checking") Then Return
-                                                                 poll.Stop()
-                                                                 labels = New String() {Control(d, "lblVersion").Text, Control(d, "lblLatestVersion").Text, Control(d, "lblUserEmail").Text}
-                                                                 d.Close()
-                                                             End Sub
-                                       poll.Start()
+                                       WhenDone(Function() Not Control(d, "lblLatestVersion").Text.StartsWith("Checking"),
+                                                Sub()
+                                                    labels = New String() {Control(d, "lblVersion").Text, Control(d, "lblLatestVersion").Text, Control(d, "lblUserEmail").Text}
+                                                    d.Close()
+                                                End Sub)
                                    End Sub)
                 Run(frm, "AboutToolStripMenuItem_Click", Nothing, Nothing)
                 Assert.Equal(New String() {Global.BulkADUsers.My.MyProject.Application.Info.Version.ToString, "Unknown - Error", ""}, labels)

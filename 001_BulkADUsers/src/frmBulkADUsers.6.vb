@@ -359,7 +359,8 @@ Partial Public Class frmBulkADUsers
     End Sub
 
     Private Sub ApplyModificationsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ApplyModificationsToolStripMenuItem.Click
-        ' Validate commits the cell being edited so that its value counts as a change.
+        ' The cell being edited is committed first so that its value counts as a change.
+        gvUsers.EndEdit()
         Me.Validate()
         If dtUsers.GetChanges(DataRowState.Modified) Is Nothing Then
             MessageBox.Show("Nothing to update!", "Grid Update", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -457,8 +458,11 @@ Partial Public Class frmBulkADUsers
         results.ShowDialog()
 
         ' Runs after the results dialog whatever each user's outcome, so the grid keeps the edited
-        ' values as its new originals and the toggle below finds nothing to discard.
+        ' values as its new originals and the toggle below finds nothing to discard. The grid
+        ' rebinds its rows then and puts the current cell back into an edit that holds nothing
+        ' typed, so that edit is cancelled.
         dtUsers.AcceptChanges()
+        gvUsers.CancelEdit()
         toggleAllowModifications(False)
     End Sub
 

@@ -245,6 +245,22 @@ Public Class BulkModifyJobTests
                 Assert.Equal("King", rows.Rows.Find("gking")("sn"))
                 Assert.Equal(DataGridViewEditMode.EditProgrammatically, frm.gvUsers.EditMode)
                 Assert.Equal("King", values(2, "sn").Single)
+
+                ' A value typed into a cell and entered is applied, leaves no pending change to
+                ' ask about, and Properties To Load afterwards reloads the grid with its new column.
+                Run(frm, "AllowModificationsToolStripMenuItem_Click", Nothing, Nothing)
+                frm.gvUsers.CurrentCell = frm.gvUsers.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("sAMAccountName").Value = "bjones").Cells("sn")
+                frm.gvUsers.EditingControl.Text = "Jonesx"
+                Run(frm.gvUsers, "ProcessDataGridViewKey", New KeyEventArgs(Keys.Enter))
+                Dim prompt As Func(Of String) = CloseNext("Pending Updates", Function(d) d.Text)
+                results("frmBulkModifyResults", Sub(r) r.Close())
+                Run(frm, "ApplyModificationsToolStripMenuItem_Click", Nothing, Nothing)
+                Forget("Pending Updates")
+                Assert.Null(prompt())
+                Assert.Equal("Jonesx", values(1, "sn").Single)
+                LoadProperty(frm, "chkMail")
+                Assert.Equal("bjones@corp.example", rows.Rows.Find("bjones")("mail"))
+                Assert.Equal("Jonesx", rows.Rows.Find("bjones")("sn"))
             End Using
         Finally
             restore()

@@ -152,12 +152,7 @@ Public Class LoadUsersJobTests
             settings.MultiValuedAttributeSeparator = ";"
             Using frm As frmBulkADUsers = StartConnected()
                 loadList(frm, "jdoe")
-                Answer("frmProperties", Sub(d)
-                                            CType(Control(d, "chkOtherTelephone"), CheckBox).Checked = True
-                                            Click(d, "bttnSave")
-                                        End Sub)
-                Run(frm, "PropertiesToLoadToolStripMenuItem_Click", Nothing, Nothing)
-                WaitIdle(frm)
+                LoadProperty(frm, "chkOtherTelephone")
                 ' Multiple values are joined with the separator.
                 Assert.Equal("+1 555 0102;+1 555 0103", Users(frm).Rows(0)("otherTelephone"))
                 Assert.Contains("otherTelephone", settings.PropertiesToLoad.OuterXml)

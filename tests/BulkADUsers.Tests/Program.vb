@@ -69,6 +69,11 @@ Friend Module Program
         poll.Start()
     End Sub
 
+    ''' <summary>Drops the answers for a form that never showed, so that no later form takes them.</summary>
+    Friend Sub Forget(ByVal formName As String)
+        answers.RemoveAll(Function(a) a.Key = formName)
+    End Sub
+
     ''' <summary>Answers the next dialog of that name by closing it and gives back what read takes from it.</summary>
     Friend Function CloseNext(ByVal formName As String, ByVal read As Func(Of Form, String)) As Func(Of String)
         Dim text As String = Nothing
@@ -127,6 +132,16 @@ Friend Module Program
             Threading.Thread.Sleep(20)
         Loop Until (Not frm.bwkAcquireUsers.IsBusy AndAlso Not frm.bwkUpdateUsers.IsBusy AndAlso answers.Count = 0) OrElse Now > until
         Application.DoEvents()
+    End Sub
+
+    ''' <summary>Ticks one more box in Properties To Load, saves it and waits for the grid to reload.</summary>
+    Friend Sub LoadProperty(ByVal frm As frmBulkADUsers, ByVal checkBox As String)
+        Answer("frmProperties", Sub(d)
+                                    CType(Control(d, checkBox), CheckBox).Checked = True
+                                    Click(d, "bttnSave")
+                                End Sub)
+        Run(frm, "PropertiesToLoadToolStripMenuItem_Click", Nothing, Nothing)
+        WaitIdle(frm)
     End Sub
 
     Friend Function Users(ByVal frm As frmBulkADUsers) As DataTable

@@ -143,6 +143,7 @@ Partial Public Class frmBulkADUsers
             End If
             Return adEntry
         Catch ex As Exception
+            If adEntry IsNot Nothing Then adEntry.Dispose()
             ' The GUID form of the path finds the account wherever it now sits in the directory,
             ' independent of its name or container.
             Dim guidADsPath As String = adBinding.LDAPBaseBind & "/<GUID=" & row("GUID").ToString & ">"

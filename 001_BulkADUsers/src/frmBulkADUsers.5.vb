@@ -25,9 +25,9 @@ Partial Public Class frmBulkADUsers
         Dim groupPicker As New CalbeRen.frmSyriVanADGroupPicker(Me.adBinding)
         groupPicker.ShowDialog()
 
-        ' Only the selection count is checked, not DialogResult, so closing the picker with groups
-        ' still selected starts an acquire.
-        If groupPicker.SelectedGroups.Count > 0 Then
+        ' Both OK and at least one selected group are required before an acquire starts.
+        If groupPicker.DialogResult = System.Windows.Forms.DialogResult.OK AndAlso
+            groupPicker.SelectedGroups.Count > 0 Then
             ' Assigning Nothing resets every field of getUsersInfo to its default. Settings from a
             ' previous acquire, such as a search filter or a user list, therefore do not carry
             ' into this run.
@@ -72,6 +72,8 @@ Partial Public Class frmBulkADUsers
             setStatus("Acquiring Users...", Me.picUsers)
             bwkAcquireUsers.RunWorkerAsync()
         End If
+
+        ouPicker.Dispose()
     End Sub
 
     ''' <summary>
@@ -100,6 +102,8 @@ Partial Public Class frmBulkADUsers
             setStatus("Acquiring Users...", Me.picUsers)
             bwkAcquireUsers.RunWorkerAsync()
         End If
+
+        queryForm.Dispose()
     End Sub
 
 

@@ -333,7 +333,7 @@ Partial Public Class frmBulkADUsers
         tsbClear.Enabled = Not isAllowed
         tsbCSVUpdate.Enabled = Not isAllowed And Not My.Settings.DisableCSVUpdate
         tsbExportToCSV.Enabled = Not isAllowed
-        tsbExportToExcel.Enabled = Not isAllowed And Not My.Settings.DisableEditInExcel
+        tsbExportToExcel.Enabled = Not isAllowed
         tsbExportToTSV.Enabled = Not isAllowed
         tsbFromGroup.Enabled = Not isAllowed
         tsbFromList.Enabled = Not isAllowed
@@ -345,7 +345,7 @@ Partial Public Class frmBulkADUsers
         tslBulkModify.Enabled = Not isAllowed
         tslExport.Enabled = Not isAllowed
         tslGetUsers.Enabled = Not isAllowed
-        tsbEditInExcel.Enabled = Not isAllowed
+        tsbEditInExcel.Enabled = Not isAllowed And Not My.Settings.DisableEditInExcel
         tsbRefresh.Enabled = Not isAllowed
         ClearListToolStripMenuItem.Enabled = Not isAllowed
         ExportListToolStripMenuItem.Enabled = Not isAllowed

@@ -9,8 +9,7 @@ Public Class frmBulkConfig
             fb.SelectedPath = defaultPath
         Catch ex As Exception
         End Try
-        fb.ShowDialog()
-        If Not (fb.SelectedPath = "") Then
+        If fb.ShowDialog() = DialogResult.OK AndAlso Not (fb.SelectedPath = "") Then
             txtPath.Text = fb.SelectedPath
         End If
     End Sub

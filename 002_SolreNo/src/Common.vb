@@ -34,6 +34,12 @@ Public Class Common
                 End If
             Next
 
+            For i As Integer = maxIdx + 1 To thatV.GetUpperBound(0)
+                If (CInt(thatV(i)) > 0) Then
+                    Return VersionCompare.Older
+                End If
+            Next
+
             Return VersionCompare.Current
         Catch ex As Exception
             Return VersionCompare.Unknown
@@ -43,11 +49,13 @@ Public Class Common
     Public Shared Function ReadFromURL(ByVal url As String) As String
         Try
             Dim req As WebRequest = WebRequest.Create(url)
-            Dim rsp As WebResponse = req.GetResponse
-            Dim vReader As StreamReader = New StreamReader(rsp.GetResponseStream)
-            Dim contents As String = vReader.ReadToEnd
-            vReader.Close()
-            Return contents
+            Using rsp As WebResponse = req.GetResponse
+                Using vReader As StreamReader = New StreamReader(rsp.GetResponseStream)
+                    Dim contents As String = vReader.ReadToEnd
+                    vReader.Close()
+                    Return contents
+                End Using
+            End Using
         Catch ex As Exception
             Return ""
         End Try
@@ -75,8 +83,9 @@ Public Class Common
         cscriptprocess.Start()
 
         Dim strOut, strErr As String
+        Dim errTask As System.Threading.Tasks.Task(Of String) = cscriptprocess.StandardError.ReadToEndAsync()
         strOut = cscriptprocess.StandardOutput.ReadToEnd()
-        strErr = cscriptprocess.StandardError.ReadToEnd()
+        strErr = errTask.Result
         cscriptprocess.WaitForExit()
         strOut = trimCommandLineOutput(strOut)
 

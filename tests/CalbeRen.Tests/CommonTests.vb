@@ -15,6 +15,7 @@ Public Class CommonTests
     <Fact>
     Public Sub SpecialCharsAreEscapedForFilters()
         Assert.Equal("a\5cb\28c\29\2fd", Common.ReplaceSpecialChars("a\b(c)/d"))
+        Assert.Equal("jo\2a", Common.ReplaceSpecialChars("jo*"))
     End Sub
 
     <Fact>

@@ -7,6 +7,7 @@ Public Class CommonTests
         Assert.Equal(Common.VersionCompare.Older, Common.VersionCheck("2.1.0", "2.0.9"))
         Assert.Equal(Common.VersionCompare.Newer, Common.VersionCheck("2.0.9", "2.1.0"))
         Assert.Equal(Common.VersionCompare.Current, Common.VersionCheck("2.1.0", "2.1.0"))
+        Assert.Equal(Common.VersionCompare.Older, Common.VersionCheck("2.1.0.1", "2.1.0"))
         Assert.Equal(Common.VersionCompare.Unknown, Common.VersionCheck("", "2.1.0"))
     End Sub
 

@@ -91,7 +91,7 @@ Public Class PasswordGenerator
                sr = New StreamReader(pfile)
                ' Line ends may be CRLF or CR. A bare LF is removed rather than treated as a
                ' separator.
-               arrWords = sr.ReadToEnd().Replace(ControlChars.Lf, "").ToString().Split(ControlChars.Cr)
+               arrWords = sr.ReadToEnd().Replace(ControlChars.Lf, "").ToString().Split(New Char() {ControlChars.Cr}, StringSplitOptions.RemoveEmptyEntries)
                sr.Close()
            Catch ex As Exception
                ' arrWords stays Nothing here, so the file is read again on the next call to
@@ -111,6 +111,9 @@ Public Class PasswordGenerator
        Private Function randomWord() As String
            If arrWords Is Nothing Then
                readWords()
+           End If
+           If arrWords Is Nothing OrElse arrWords.Length = 0 Then
+               Throw New IOException("Unable to read from words list")
            End If
            Dim nWords As Int32 = arrWords.Length
            randomWord = arrWords(rnd.Next(nWords))
@@ -220,12 +223,12 @@ Public Class PasswordGenerator
 		Return strReturnPassword
 	End Function
 	Private Function randomUppercase() As String
-           Dim strRet As String = Chr(rnd.Next(65, 90))
+           Dim strRet As String = Chr(rnd.Next(65, 91))
            Return strRet
        End Function
 
 	Private Function randomLowercase() As String
-           Dim strRet As String = Chr(rnd.Next(97, 122))
+           Dim strRet As String = Chr(rnd.Next(97, 123))
 		Return strRet
 	End Function
 
@@ -239,16 +242,16 @@ Public Class PasswordGenerator
        ''' Picks one of the ASCII punctuation blocks, then a character from it.
        ''' </summary>
        Private Function randomSymbol() As String
-           Dim intp As Int32 = rnd.Next(1, 4)
+           Dim intp As Int32 = rnd.Next(1, 5)
            Select Case intp
                Case 1
-                   Return Chr(rnd.Next(33, 47))
+                   Return Chr(rnd.Next(33, 48))
                Case 2
-                   Return Chr(rnd.Next(58, 64))
+                   Return Chr(rnd.Next(58, 65))
                Case 3
-                   Return Chr(rnd.Next(91, 96))
+                   Return Chr(rnd.Next(91, 97))
                Case Else
-                   Return Chr(rnd.Next(123, 126))
+                   Return Chr(rnd.Next(123, 127))
            End Select
        End Function
 
@@ -329,7 +332,7 @@ Public Class SyriVanADSchemaProperty
 				Case "2.5.5.10"
 					Return System.DirectoryServices.ActiveDirectory.ActiveDirectorySyntax.OctetString
 				Case "2.5.5.12"
-					Return System.DirectoryServices.ActiveDirectory.ActiveDirectorySyntax.CaseIgnoreString
+					Return System.DirectoryServices.ActiveDirectory.ActiveDirectorySyntax.DirectoryString
 				Case "2.5.5.15"
 					Return System.DirectoryServices.ActiveDirectory.ActiveDirectorySyntax.SecurityDescriptor
 				Case "2.5.5.17"

@@ -11,6 +11,14 @@ Public Class PasswordGeneratorTests
             Dim p As String = g.GeneratePassword("jdoe", "8", False, False, False, False, "%username%-%d%l%u%s%d")
             Assert.Matches("^jdoe-[0-9][a-z][A-Z]" & Sym & "[0-9]$", p)
         Next
+        ' The last letter of each case and of each symbol block can be drawn too.
+        Dim drawn As New Text.StringBuilder
+        For i As Integer = 1 To 3000
+            drawn.Append(g.GeneratePassword("x", "8", False, False, False, False, "%u%l%s"))
+        Next
+        For Each c As Char In "Zz/@`~"
+            Assert.Contains(CStr(c), drawn.ToString)
+        Next
     End Sub
 
     <Fact>

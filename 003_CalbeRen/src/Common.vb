@@ -33,6 +33,7 @@ Public Class Common
         value = value.Replace("\", "\5c")
         value = value.Replace("(", "\28")
         value = value.Replace(")", "\29")
+        value = value.Replace("*", "\2a")
         value = value.Replace("/", "\2f")
         Return value
     End Function
@@ -55,7 +56,7 @@ Public Class Common
             Dim Temparr() As String = temp.Split(","c)
             Array.Reverse(Temparr)
             temp = String.Join("/", Temparr)
-            temp = dcNames & temp.Replace("/OU=", "/").Replace("<<comma>>", ",")
+            temp = dcNames & temp.Replace("/OU=", "/").Replace("<<comma>>", ",").Replace("<<comma>>", ",")
             Return temp
         Catch ex As Exception
             Return dn

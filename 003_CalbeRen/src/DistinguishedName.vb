@@ -20,6 +20,7 @@ Public Class DistinguishedName
     ''' completion. "" means not found.
     ''' </summary>
     Dim _dn As String
+    Dim _verified As Boolean
     Dim _adBinding As SyriVanLDAPBinding
     Dim _attributeName As String = ""
     ''' <summary>
@@ -91,7 +92,7 @@ Public Class DistinguishedName
     ''' </summary>
     Public ReadOnly Property IsVerified() As Boolean
         Get
-            Return Me.lblDNOK.Visible
+            Return _verified
         End Get
     End Property
 
@@ -125,12 +126,13 @@ Public Class DistinguishedName
     ''' </summary>
     Private Sub BackgroundWorker1_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
         _dn = ""
+        Dim dnText As String = CStr(e.Argument)
 
         Try
             Dim u As SyriVanADUser = Nothing
 
             Try
-                u = New SyriVanADUser(Me.ADBinding.LDAPBaseBind.ToString + "/" + Me.txtDN.Text, ADBinding)
+                u = New SyriVanADUser(Me.ADBinding.LDAPBaseBind.ToString + "/" + dnText, ADBinding)
                 _dn = u.Properties("distinguishedName").Value
             Catch ex As Exception
                 'check if value provided is a unique user
@@ -140,7 +142,7 @@ Public Class DistinguishedName
                 Try
                     dirRoot = ADBinding.GetRootEntry
 
-                    Dim searchValue As String = Common.ReplaceSpecialChars(Me.txtDN.Text)
+                    Dim searchValue As String = Common.ReplaceSpecialChars(dnText)
                     Dim sFilter As String = Me.SearchFilter.Replace("?", searchValue)
                     ' An empty result means no user was chosen or found. u is then still
                     ' Nothing and _dn stays "".
@@ -166,6 +168,7 @@ Public Class DistinguishedName
                 End Try
 
             End Try
+            If u IsNot Nothing Then u.Dispose()
         Catch ex As Exception
             _dn = ""
         End Try
@@ -190,6 +193,7 @@ Public Class DistinguishedName
 
         Me.txtDN.Enabled = True
         Me.chkEnable.Enabled = True
+        Me.bttnCheckDN.Enabled = True
     End Sub
 
     Private Sub bttnCheckDN_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bttnCheckDN.Click
@@ -204,7 +208,8 @@ Public Class DistinguishedName
             Me.Timer1.Enabled = True
             Me.txtDN.Enabled = False
             Me.chkEnable.Enabled = False
-            Me.BackgroundWorker1.RunWorkerAsync()
+            Me.bttnCheckDN.Enabled = False
+            Me.BackgroundWorker1.RunWorkerAsync(Me.txtDN.Text)
         End If
     End Sub
 
@@ -213,6 +218,7 @@ Public Class DistinguishedName
     ''' </summary>
     Private Sub setLabel(ByVal label As Label)
         'Toggles display of labels
+        _verified = (label Is Me.lblDNOK)
         If label Is Nothing Then
             'Make all invisible
             Me.lblUnverified.Visible = False

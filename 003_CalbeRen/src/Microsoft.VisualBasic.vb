@@ -848,8 +848,12 @@ Partial Public Class frmBulkModify
                                                         BulkModifyTemplate.ModifyModes.Replace, True)
                 BulkModifyTemplates.Add(newTemplate)
 
-                ' A drive must be selected in cboTSHomeDrive. With none, SelectedItem is Nothing
-                ' and ToString throws.
+                ' A drive must be selected in cboTSHomeDrive. With none, the OK action stops with a
+                ' validation message.
+                If cboTSHomeDrive.SelectedItem Is Nothing Then
+                    MessageBox.Show("Connect home folder is specified but you have not selected a drive", "Validation Error", MessageBoxButtons.OK, MessageBoxIcon.Hand)
+                    Exit Sub
+                End If
                 newTemplate = New BulkModifyTemplate("TerminalServicesHomeDrive", cboTSHomeDrive.SelectedItem.ToString, _
                                                         BulkModifyTemplate.FrameworkTypes.String, _
                                                         BulkModifyTemplate.ModifyModes.Replace, False)
@@ -1067,10 +1071,16 @@ Partial Public Class frmBulkModify
     End Sub
 
     Private Sub bwkSchema_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bwkSchema.RunWorkerCompleted
+        If e.Error IsNot Nothing Then
+            LoadAttributeWait1.Visible = False
+            MessageBox.Show("Unable to read the user attributes: " & e.Error.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Hand)
+            Exit Sub
+        End If
+
         'Update the drop down
         userAttributeList.Sort()
-        ' The list is sorted before binding, so the dropdown shows the attributes in order. The
-        ' wait indicator is hidden only after the data source is set.
+        ' The list is sorted before binding, so the dropdown shows the attributes in order. On
+        ' success the wait indicator is hidden only after the data source is set.
         cboADProperties.DataSource = userAttributeList
         LoadAttributeWait1.Visible = False
 

@@ -89,7 +89,7 @@ Public Class MultiValuedDN
             pnlMVString.Enabled = False
             ' The Check button sits inside the disabled panel, so it cannot start the worker a
             ' second time while it is still busy.
-            Me.BackgroundWorker1.RunWorkerAsync()
+            Me.BackgroundWorker1.RunWorkerAsync(txtDN.Text)
         End If
     End Sub
 
@@ -134,19 +134,22 @@ Public Class MultiValuedDN
         ' An empty _dn is how RunWorkerCompleted tells that the check failed, so it is reset
         ' before each run.
         _dn = ""
+        Dim dnText As String = CStr(e.Argument)
         Try
-            Dim user As DirectoryServices.DirectoryEntry
+            Dim user As DirectoryServices.DirectoryEntry = Nothing
             Try
                 ' The text is first tried as a DN. If binding or reading the property fails, the
                 ' catch below searches for it as a user name instead.
-                user = New DirectoryServices.DirectoryEntry("LDAP://" & txtDN.Text)
+                user = New DirectoryServices.DirectoryEntry("LDAP://" & dnText)
                 _dn = user.Properties.Item("distinguishedName").Value
+                user.Dispose()
             Catch ex As Exception
                 'Check if dn is a smaccountname
-                Dim rootentry As New DirectoryServices.DirectoryEntry
+                If Not user Is Nothing Then user.Dispose()
+                Dim rootentry As DirectoryServices.DirectoryEntry = Nothing
                 Try
                     rootentry = ADBinding.GetRootEntry
-                    Dim cn As String = Common.ReplaceSpecialChars(txtDN.Text)
+                    Dim cn As String = Common.ReplaceSpecialChars(dnText)
                     ' Every "?" in SearchFilter becomes the escaped text, so each "?*" turns into
                     ' a prefix match. For example, "smith" gives (cn=smith*) and (mail=smith*)
                     ' among the six attributes tried.
@@ -156,7 +159,9 @@ Public Class MultiValuedDN
                     user = New SyriVanADUser(smaccountname, ADBinding)
                     If Not user Is Nothing Then
                         _dn = user.Properties.Item("distinguishedName").Value
+                        user.Dispose()
                     End If
+                    rootentry.Dispose()
                 Catch exb As Exception
                     If Not rootentry Is Nothing Then
                         Try
@@ -189,7 +194,7 @@ Public Class MultiValuedDN
             Me.setLabel(Me.lblDNOK)
         End If
         txtDN.Enabled = True
-        pnlMVString.Enabled = True
+        pnlMVString.Enabled = Not (optNone.Checked Or optClear.Checked)
     End Sub
 
     Private Sub bttnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bttnAdd.Click

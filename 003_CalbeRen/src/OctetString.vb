@@ -33,6 +33,7 @@ Public Class OctetString
             Else
                 getByteArray()
 
+                _values.Clear()
                 _values.Add(_value)
             End If
 

@@ -90,4 +90,13 @@ Public Class frmBulkModifyTests
         Assert.Equal(BulkModifyTemplate.FrameworkTypes.Int32, t.FrameworkType)
     End Sub
 
+    <Fact>
+    Public Sub OctetStringGivesItsValueOnceHoweverOftenRead()
+        Dim o As New OctetString
+        o.Values = New ArrayList From {New Byte() {1, 2}}
+        o.ModifyMode = BulkModifyTemplate.ModifyModes.Replace
+        ' OK may read the value once more after a validation message.
+        Call o.Values.ToArray()
+        Assert.Equal(New Object() {New Byte() {1, 2}}, o.Values.ToArray)
+    End Sub
 End Class

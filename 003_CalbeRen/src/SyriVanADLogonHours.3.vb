@@ -199,8 +199,8 @@ Partial Public Class SyriVanADLogonHours
     End Property
 
     ''' <summary>
-    ''' Cell n (1 to 168) is local week hour n-1, starting Sunday 00:00. Only allowedColor sets a
-    ''' bit. Any other colour, the disabled ones included, leaves the bit 0.
+    ''' Cell n (1 to 168) is local week hour n-1, starting Sunday 00:00. Only allowedColor or
+    ''' disabledAllowedColor sets a bit. Any other colour leaves the bit 0.
     ''' </summary>
     Private Function getLogonHours() As Byte()
         Dim bytLogonHours(20) As Byte
@@ -219,7 +219,7 @@ Partial Public Class SyriVanADLogonHours
             shtIndexNo = shtBitNo \ 8 'Rounds off the double value to integer                 
             ' Bits fill each byte from the least significant end.
             shtBitNo = shtBitNo Mod 8
-            If pnlLH.BackColor = allowedColor Then 'if some bit is allowed                     
+            If pnlLH.BackColor = allowedColor OrElse pnlLH.BackColor = CType(disabledAllowedColor, Color) Then 'if some bit is allowed                     
                 'make that bit true (eg. 1<<2= 100b), byte is reading from right 0,1,2,...to left            
                 bytLogonHours(shtIndexNo) = bytLogonHours(shtIndexNo) Or (2 ^ shtBitNo)
             End If
@@ -227,14 +227,17 @@ Partial Public Class SyriVanADLogonHours
         Return bytLogonHours
     End Function
 
+    Private bytAssignedHours() As Byte
+
     ''' <summary>
     ''' Nothing leaves every cell as it is. Bytes past index 20 are ignored. A shorter array updates
-    ''' only the hours it covers. Load sets every cell to allowed, so a value assigned before Load
-    ''' is overwritten.
+    ''' only the hours it covers. Load sets every cell to allowed and then applies the last value
+    ''' assigned again, with the time zone bias.
     ''' </summary>
     Private Sub setLogonHours(ByVal bytLogonHours() As Byte)
         Dim i As Integer = 0
         If bytLogonHours Is Nothing Then Exit Sub
+        bytAssignedHours = CType(bytLogonHours.Clone(), Byte())
         For Each bytVal As Byte In bytLogonHours 'Loop thru all bytes (byte=1 to 21)            
             If i > 20 Then Exit For
             For shtBitNo As Short = 0 To 7 'for each bit in byte (byte=1to8)            
@@ -248,9 +251,15 @@ Partial Public Class SyriVanADLogonHours
                 End If
                 Dim pnlLH As Panel = Me.Controls("pnlLH" & CStr(shtHourNo + 1))
                 If CLng(bytVal) And (2 ^ shtBitNo) Then
-                    pnlLH.BackColor = allowedColor
-                Else
+                    If Me.Enabled Then
+                        pnlLH.BackColor = allowedColor
+                    Else
+                        pnlLH.BackColor = disabledAllowedColor
+                    End If
+                ElseIf Me.Enabled Then
                     pnlLH.BackColor = deniedColor
+                Else
+                    pnlLH.BackColor = disabledDeniedColor
                 End If
             Next
             i += 1
@@ -347,6 +356,7 @@ Partial Public Class SyriVanADLogonHours
                 pnlLH.BackColor = disabledAllowedColor
             End If
         Next
+        If bytAssignedHours IsNot Nothing Then setLogonHours(bytAssignedHours)
 
     End Sub
 

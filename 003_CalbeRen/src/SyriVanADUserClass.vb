@@ -876,17 +876,21 @@ Partial Public Class SyriVanADUser
         ' A nonzero page size turns on paged search, so FindAll is not cut off at the server's
         ' size limit.
         ds.PageSize = My.Settings.DefaultPageSize
+        Dim results As SearchResultCollection = Nothing
 
         Try
-            For Each sr As SearchResult In ds.FindAll()
+            results = ds.FindAll()
+            For Each sr As SearchResult In results
                 Dim aGroupName As String = CType(sr.Properties("sAMAccountName")(0), String)
                 ' Keys are lowercased so IsMember ignores case. Hashtable.Add throws on a
                 ' duplicate key.
                 hGroups.Add(aGroupName.ToLower, aGroupName)
             Next
         Catch ex As Exception
+            hGroups = Nothing
             Throw ex
         Finally
+            If results IsNot Nothing Then results.Dispose()
             ds.Dispose()
             ds = Nothing
             de.Dispose()

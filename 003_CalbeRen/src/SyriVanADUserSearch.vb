@@ -36,6 +36,7 @@ Public Class SyriVanADUserSearch
             .Add("sAMAccountName")
             .Add("distinguishedName")
             .Add("userAccountControl")
+            .Add("lockouttime")
             If propertiesToLoad Is Nothing = False Then
                 For Each pName In propertiesToLoad.Keys
                     ' This skips names that are already requested, so no attribute is listed
@@ -74,7 +75,7 @@ Public Class SyriVanADUserSearch
                 Dim searchResult As SearchResult
 
                 For Each searchResult In searchResults
-                    If resultsCount >= maxResults Then
+                    If maxResults > 0 AndAlso resultsCount >= maxResults Then
                         MessageBox.Show("The search limit of " & _
                         maxResults.ToString & " user accounts has been exceeded.  The first " & _
                         maxResults.ToString & " user accounts will be displayed.", "User Limit Exceeded", _
@@ -146,6 +147,7 @@ Public Class SyriVanADUserSearch
                 Dim myFindOne As New frmSyriVanSelectADUser(myDatatable)
                 myFindOne.ShowDialog()
                 adsPath = myFindOne.SelectedADsPath
+                myFindOne.Dispose()
                 ' An empty path means the dialog closed without a choice.
                 If adsPath = "" Then Throw New Exception("No user selected")
             End If

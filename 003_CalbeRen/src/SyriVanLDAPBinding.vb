@@ -271,8 +271,7 @@ Public Class SyriVanLDAPBinding
             dirRoot = GetBaseEntry()
             'Convert dn into DNS format
 
-            dnsName = dirRoot.Properties("distinguishedName")(0).ToString
-            dnsName = Common.ConvertDistinguishedNameToDNS(dnsName)
+            dnsName = Common.ConvertDistinguishedNameToDNS(dirRoot.Properties("distinguishedName")(0).ToString)
 
             'Get domain password properties
             _minPasswordLength = CType(dirRoot.Properties("minPwdLength").Value, Integer)

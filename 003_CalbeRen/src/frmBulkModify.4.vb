@@ -89,6 +89,10 @@ Partial Public Class frmBulkModify
     End Sub
 
     Private Sub bwkPrimaryGroupList_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bwkPrimaryGroupList.RunWorkerCompleted
+        If e.Error IsNot Nothing Then
+            MsgBox(e.Error.Message)
+            Exit Sub
+        End If
         ' The combo displays the group's sAMAccountName and uses its primaryGroupToken as the
         ' value. Clearing Text leaves no group shown as selected.
         Me.cboPrimaryGroup.DataSource = New BindingSource(primaryGrpList, Nothing)
@@ -116,11 +120,13 @@ Partial Public Class frmBulkModify
             ' server response allows.
             search.PageSize = CInt(My.Settings.DefaultPageSize)
 
-            For Each results In search.FindAll()
-                ' Dictionary.Add throws ArgumentException if the same sAMAccountName appears
-                ' twice.
-                Me.primaryGrpList.Add(results.Properties("sAMAccountName")(0).ToString, results.Properties("primaryGroupToken")(0).ToString)
-            Next
+            Using resultsColl As SearchResultCollection = search.FindAll()
+                For Each results In resultsColl
+                    ' Dictionary.Add throws ArgumentException if the same sAMAccountName appears
+                    ' twice.
+                    Me.primaryGrpList.Add(results.Properties("sAMAccountName")(0).ToString, results.Properties("primaryGroupToken")(0).ToString)
+                Next
+            End Using
 
         Catch ex As Exception
             Throw ex
@@ -143,23 +149,24 @@ Partial Public Class frmBulkModify
     End Sub
 
     Private Sub bttnAddGroup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bttnAddGroup.Click
-        Dim picker As New frmSyriVanADGroupPicker(_adBinding)
-        Dim dr As DataRow
-        Dim selectedGroup As String
-        picker.Title = "Select Groups"
-        picker.DisplayNestedGroupsOption = False
-        picker.ShowDialog()
-        For Each selectedGroup In picker.SelectedGroups.Keys
-            dr = dtGroups.NewRow
-            dr("Group") = selectedGroup
-            dr("distinguishedName") = picker.SelectedGroups.Item(selectedGroup).ToString
-            Try
-                ' Group is the table's primary key, so a group already in the list raises
-                ' ConstraintException. The catch skips that group and keeps the existing row.
-                dtGroups.Rows.Add(dr)
-            Catch ex As ConstraintException
-            End Try
-        Next
+        Using picker As New frmSyriVanADGroupPicker(_adBinding)
+            Dim dr As DataRow
+            Dim selectedGroup As String
+            picker.Title = "Select Groups"
+            picker.DisplayNestedGroupsOption = False
+            picker.ShowDialog()
+            For Each selectedGroup In picker.SelectedGroups.Keys
+                dr = dtGroups.NewRow
+                dr("Group") = selectedGroup
+                dr("distinguishedName") = picker.SelectedGroups.Item(selectedGroup).ToString
+                Try
+                    ' Group is the table's primary key, so a group already in the list raises
+                    ' ConstraintException. The catch skips that group and keeps the existing row.
+                    dtGroups.Rows.Add(dr)
+                Catch ex As ConstraintException
+                End Try
+            Next
+        End Using
 
         gvGroups.Sort(gvGroups.Columns(0), System.ComponentModel.ListSortDirection.Ascending)
     End Sub

@@ -234,6 +234,7 @@ Partial Public Class frmBulkModify
         If Not frmMVEditor.IsCancelled Then
             If frmMVEditor.Template Is Nothing Then
                 bttn.Font = New System.Drawing.Font(bttn.Font, Drawing.FontStyle.Regular)
+                otherTemplates.Remove(attributeName)
             Else
                 bttn.Font = New System.Drawing.Font(bttn.Font, Drawing.FontStyle.Bold)
                 If otherTemplates.ContainsKey(attributeName) Then

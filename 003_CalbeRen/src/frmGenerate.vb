@@ -11,6 +11,7 @@ Public Class frmGenerate
             If value = "%w %w" Then
                 optPassPhrase.Checked = True
             ElseIf value = "" Then
+                txtMask.Text = value
                 optStandard.Checked = True
             Else
                 optPassPhrase.Checked = True
@@ -73,7 +74,11 @@ Public Class frmGenerate
             Return optMask.Checked Or optPassPhrase.Checked
         End Get
         Set(ByVal value As Boolean)
-            optMask.Checked = value
+            If value Then
+                optMask.Checked = True
+            Else
+                optStandard.Checked = True
+            End If
         End Set
     End Property
 

@@ -44,7 +44,7 @@ Public Class frmProperties
     ''' </summary>
     Private Sub removeItem(ByVal name As String)
         lvProperties.Items.Remove(propH.Item(name.ToLower))
-        propH.Remove(name)
+        propH.Remove(name.ToLower)
         toggleCheck(name, False)
     End Sub
 
@@ -185,7 +185,7 @@ Public Class frmProperties
     ''' </summary>
     Private Sub bttnRemoveProperty_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bttnRemoveProperty.Click
         For Each item As ListViewItem In lvProperties.SelectedItems
-            propH.Remove(item.Text)
+            propH.Remove(item.Text.ToLower)
             toggleCheck(item.Text.ToLower, False)
             lvProperties.Items.Remove(item)
         Next
@@ -229,11 +229,11 @@ Public Class frmProperties
 
     Private Function serializeProperties() As String
         Dim ToReturn As String = ""
-        Dim current As DictionaryEntry
-        For Each current In PropertiesToLoad
-            ToReturn &= current.Key & ":" & current.Value & ","
+        Dim current As String
+        For Each current In PropertiesToLoad.Keys
+            ToReturn &= current & ":" & PropertiesToLoad.Item(current) & ","
         Next
-        ToReturn.TrimEnd(",")
+        ToReturn = ToReturn.TrimEnd(",")
         Return ToReturn
     End Function
 

@@ -87,6 +87,7 @@ Public Class frmStaticRoutes
             dr("Metric") = frmAddRoute.Metric
             dtStaticRoutes.Rows.Add(dr)
         End If
+        frmAddRoute.Dispose()
 
     End Sub
 

@@ -90,9 +90,10 @@ Public Class frmSyriVanADConnect
 #End Region
 
     Private Sub bttnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
-        Dim objConn As SyriVanLDAPBinding = Me.SyriVanLDAPBinding
+        Dim objConn As SyriVanLDAPBinding
         Me.Cursor = Cursors.WaitCursor
         Try
+            objConn = Me.SyriVanLDAPBinding
             objConn.VerifyConnection()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Connection Error", MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -450,7 +450,11 @@ Public Class frmSyriVanADGroupPicker
 
     Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
 
-        Me.bindGrid()
+        If e.Error IsNot Nothing Then
+            MessageBox.Show("Unable to load groups: " & e.Error.Message, "Loading Groups", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Else
+            Me.bindGrid()
+        End If
         Me.resetStatus()
         Me.BackgroundWorker1.Dispose()
 

@@ -191,6 +191,7 @@ Public Class frmSyriVanLDAPQuery
             SearchRoots = selectOUs.SelectedOUs
             SearchScope = selectOUs.Scope
         End If
+        selectOUs.Dispose()
     End Sub
 
     Private Sub bttnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bttnOK.Click

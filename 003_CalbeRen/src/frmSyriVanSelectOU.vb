@@ -175,14 +175,19 @@ Public Class frmSyriVanSelectOU
             If e.Node.Nodes(0).Text = "<placeholder>" Then
                 Dim path As String = CStr(hOUs.Item(e.Node))
                 Dim entry As DirectoryEntry = New DirectoryEntry(path, ADBinding.UserName, ADBinding.Password, ADBinding.AuthenticationType)
-                addChildren(entry, e.Node)
-                entry.Dispose()
+                Try
+                    addChildren(entry, e.Node)
+                Finally
+                    entry.Dispose()
+                    e.Node.SelectedImageIndex = curImage
+                    e.Node.ImageIndex = curImage
+                End Try
+                ' addChildren appends after the placeholder, so index 0 is still the placeholder when
+                ' this runs.
+                e.Node.Nodes(0).Remove()
             End If
             e.Node.SelectedImageIndex = curImage
             e.Node.ImageIndex = curImage
-            ' addChildren appends after the placeholder, so index 0 is still the placeholder when
-            ' this runs.
-            e.Node.Nodes(0).Remove()
         End If
     End Sub
 

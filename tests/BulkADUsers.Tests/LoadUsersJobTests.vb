@@ -79,12 +79,18 @@ Public Class LoadUsersJobTests
     Public Sub OULoadsOneLevelOrTheWholeSubtree()
         Using frm As frmBulkADUsers = StartConnected()
             For Each scope As String In New String() {"optOneLevel", "optSubtree"}
+                Dim children As String = Nothing
                 load(frm, "FromOUToolStripMenuItem_Click", "frmSyriVanSelectOU",
                      Sub(d)
                          CType(Control(d, scope), RadioButton).Checked = True
-                         CType(Control(d, "TreeView1"), TreeView).Nodes(0).Nodes.Cast(Of TreeNode).First(Function(n) n.Text = "Staff").Checked = True
+                         Dim staff As TreeNode = CType(Control(d, "TreeView1"), TreeView).Nodes(0).Nodes.Cast(Of TreeNode).First(Function(n) n.Text = "Staff")
+                         ' Its one child OU stays when the node is expanded a second time.
+                         staff.Expand() : staff.Collapse() : staff.Expand()
+                         children = String.Join(",", staff.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+                         staff.Checked = True
                          Click(d, "bttnOK")
                      End Sub)
+                Assert.Equal("Sales", children)
                 Assert.Contains("jdoe", names(frm))
                 Assert.Equal(scope = "optSubtree", Users(frm).Rows.Cast(Of DataRow).Any(Function(r) CStr(r("ADsPath")).Contains(",OU=Sales,")))
                 Run(frm, "ClearListToolStripMenuItem_Click", Nothing, Nothing)

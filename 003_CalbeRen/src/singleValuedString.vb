@@ -162,7 +162,9 @@ Public Class SingleValuedString
     End Sub
 
     Private Sub setValidationOK()
-        txtValue.Font = New Font(txtValue.Font, FontStyle.Regular)
+        If txtValue.Font.Style <> FontStyle.Regular Then
+            txtValue.Font = New Font(txtValue.Font, FontStyle.Regular)
+        End If
         ' An unassigned Color is Color.Empty, which returns the box to its default background.
         Dim defaultColor As Color
         txtValue.BackColor = defaultColor
@@ -176,7 +178,9 @@ Public Class SingleValuedString
         picWarning.Visible = True
         txtValue.BackColor = Color.AntiqueWhite
         txtValue.ForeColor = Color.Red
-        txtValue.Font = New Font(txtValue.Font, FontStyle.Bold)
+        If txtValue.Font.Style <> FontStyle.Bold Then
+            txtValue.Font = New Font(txtValue.Font, FontStyle.Bold)
+        End If
         _validationOK = False
     End Sub
 

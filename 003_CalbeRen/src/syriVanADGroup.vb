@@ -36,7 +36,7 @@ Public Class SyriVanADGroup
     ''' Throws when no group matches; with several matches only the first is used.
     ''' </summary>
     Shared Function GetGroup(ByVal groupName As String, ByRef adCn As SyriVanLDAPBinding) As SyriVanADGroup
-        Dim root As DirectoryEntry
+        Dim root As DirectoryEntry = Nothing
         Dim searcher As DirectorySearcher = Nothing
         Try
             root = adCn.GetRootEntry
@@ -64,6 +64,7 @@ Public Class SyriVanADGroup
             Throw ex
         Finally
             If searcher IsNot Nothing Then searcher.Dispose()
+            If root IsNot Nothing Then root.Dispose()
         End Try
     End Function
 

@@ -29,7 +29,7 @@ Partial Public Class frmBulkADUsers
         updateInfo.Progress = New ProgressState
         updateInfo.Progress.TotalItemCount = dtUsers.Rows.Count
 
-        Dim generatePasswords As Boolean = False
+        Dim refreshImages As Boolean = False
 
         'for each attribute check whether the 'AccountIsDisabled' property is included - will affect row status update
         If updateInfo.BulkModifyTemplates Is Nothing Then
@@ -39,7 +39,7 @@ Partial Public Class frmBulkADUsers
         For Each bmt As BulkModifyTemplate In updateInfo.BulkModifyTemplates
             ' When any template targets AccountIsDisabled, each row's image is refreshed below,
             ' because its enabled state may have changed.
-            If bmt.Attribute = "AccountIsDisabled" Then generatePasswords = True
+            If bmt.Attribute = "AccountIsDisabled" Then refreshImages = True
         Next
 
         'Create log file
@@ -83,7 +83,7 @@ Partial Public Class frmBulkADUsers
             ' Status starts as the result enum's name, for example "Failure", and failures and
             ' warnings then get a pointer to the log added.
             dr("Status") = System.Enum.GetName(GetType(BulkModifyResult.ResultType), currentUser.UserResult)
-            If generatePasswords Then setImage(dr, adObject)
+            If refreshImages Then setImage(dr, adObject)
 
             Select Case currentUser.UserResult
                 Case BulkModifyResult.ResultType.Failure

@@ -80,20 +80,20 @@ Partial Public Class frmBulkADUsers
     End Sub
 
     Private Sub MoveUsersToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MoveUsersToolStripMenuItem.Click
-        Dim frmSelectExcludeOU As New frmSyriVanSelectOU
-        frmSelectExcludeOU.ScopeOptionsVisible = False
+        Dim ouPicker As New frmSyriVanSelectOU
+        ouPicker.ScopeOptionsVisible = False
         ' A move needs an OU as the target, so the domain root cannot be picked.
-        frmSelectExcludeOU.CanSelectDomain = False
-        frmSelectExcludeOU.ADBinding = adBinding
-        frmSelectExcludeOU.Text = "Select OU"
-        frmSelectExcludeOU.ShowDialog()
+        ouPicker.CanSelectDomain = False
+        ouPicker.ADBinding = adBinding
+        ouPicker.Text = "Select OU"
+        ouPicker.ShowDialog()
         ' An empty SelectedOU means nothing was chosen, and no update runs.
-        If frmSelectExcludeOU.SelectedOU <> "" Then
+        If ouPicker.SelectedOU <> "" Then
             setStatus("Move Users...", picMove)
             Dim updateTemplates As New List(Of BulkModifyTemplate), updateTemplate As BulkModifyTemplate
             ' A move is expressed as a single Set of ParentContainer to the chosen OU and runs
             ' through the same worker as a bulk modify.
-            updateTemplate = New BulkModifyTemplate("ParentContainer", frmSelectExcludeOU.SelectedOU, BulkModifyTemplate.FrameworkTypes.NotApplicable, BulkModifyTemplate.ModifyModes.Replace, False)
+            updateTemplate = New BulkModifyTemplate("ParentContainer", ouPicker.SelectedOU, BulkModifyTemplate.FrameworkTypes.NotApplicable, BulkModifyTemplate.ModifyModes.Replace, False)
             updateTemplates.Add(updateTemplate)
             updateInfo = New UpdateUserInfo
             updateInfo.BulkModifyTemplates = updateTemplates

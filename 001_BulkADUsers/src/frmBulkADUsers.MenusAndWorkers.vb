@@ -291,7 +291,7 @@ Partial Public Class frmBulkADUsers
     ''' This runs on the worker thread and dispatches on the mode set in getUsersInfo before
     ''' RunWorkerAsync. An unlisted mode does nothing.
     ''' </summary>
-    Private Sub bwkGetUsersFromQuery_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bwkAcquireUsers.DoWork
+    Private Sub bwkAcquireUsers_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bwkAcquireUsers.DoWork
         Try
             Select Case Me.getUsersInfo.AcquireMode
                 Case AcquireUserInfo.AcquireModes.FromGroup
@@ -313,7 +313,7 @@ Partial Public Class frmBulkADUsers
     ''' throws on anything else. Setting pbStatus.Value throws if the percentage falls outside the
     ''' bar's Minimum..Maximum.
     ''' </summary>
-    Private Sub bwkGetUsersFromQuery_ProgressChanged(ByVal sender As System.Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles bwkAcquireUsers.ProgressChanged, bwkUpdateUsers.ProgressChanged
+    Private Sub bwkWorkers_ProgressChanged(ByVal sender As System.Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles bwkAcquireUsers.ProgressChanged, bwkUpdateUsers.ProgressChanged
         pbStatus.Value = e.ProgressPercentage
         Dim progressData As ProgressState = CType(e.UserState, ProgressState)
         lblProgress.Text = progressData.ItemsProcessed.ToString & " / " & progressData.TotalItemCount.ToString
@@ -333,7 +333,7 @@ Partial Public Class frmBulkADUsers
     ''' The grid is rebound here, on the UI thread, only after the worker has finished filling
     ''' dtUsers.
     ''' </summary>
-    Private Sub bwkGetUsersFromQuery_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bwkAcquireUsers.RunWorkerCompleted
+    Private Sub bwkAcquireUsers_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bwkAcquireUsers.RunWorkerCompleted
         GC.Collect()
         resetStatus()
         gvUsers.DataSource = dtUsers
@@ -405,7 +405,7 @@ Partial Public Class frmBulkADUsers
                 Case UpdateUserInfo.UpdateTypes.UnlockUsers
                     unlockUsers()
                 Case UpdateUserInfo.UpdateTypes.DataTableUpdate
-                    dTUpdate()
+                    dataTableUpdate()
                 Case UpdateUserInfo.UpdateTypes.RunScript
                     runScript()
                 Case Else

@@ -15,7 +15,7 @@ Partial Public Class frmBulkADUsers
     ''' and rebuilds dtUsers from the modified users. It runs on bwkUpdateUsers, and updateInfo must
     ''' be fully set before that worker starts.
     ''' </summary>
-    Private Sub dTUpdate()
+    Private Sub dataTableUpdate()
 
         'This method will update the users directory tree in a worker thread
         'having a dataTable to prevent locking and maximize performance
@@ -380,7 +380,7 @@ Partial Public Class frmBulkADUsers
                 ' separate values on import.
                 updateInfo.MultiValuedSep = My.Settings.MultiValuedAttributeSeparator
                 ' With ADsPath as the binding column, each row binds directly to one object and
-                ' the search branch in dTUpdate is not used.
+                ' the search branch in dataTableUpdate is not used.
                 updateInfo.AllowBindToMany = False 'we assume that the DT does not have multiple attributes to bind on
                 updateInfo.BindingColumn = bindCol
                 updateInfo.UpdateDT = dt
@@ -388,7 +388,7 @@ Partial Public Class frmBulkADUsers
                 setStatus("Updating User Attributes...", picUpdate)
 
 
-                ' updateInfo must be complete before this call, because dTUpdate reads it on the
+                ' updateInfo must be complete before this call, because dataTableUpdate reads it on the
                 ' worker thread.
                 bwkUpdateUsers.RunWorkerAsync()
 

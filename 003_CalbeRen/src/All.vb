@@ -54,29 +54,29 @@ Public Class PasswordGenerator
            ' Must run before the %u loop, or %u would consume the start of "%username%" and leave
            ' "sername%".
            While strPass.IndexOf("%username%") >= 0
-               strPass = replace1(strPass, "%username%", userName)
+               strPass = replaceFirst(strPass, "%username%", userName)
            End While
            While strPass.IndexOf("%d") >= 0
-               strPass = replace1(strPass, "%d", randomDigit)
+               strPass = replaceFirst(strPass, "%d", randomDigit)
            End While
            While strPass.IndexOf("%l") >= 0
-               strPass = replace1(strPass, "%l", randomLowercase)
+               strPass = replaceFirst(strPass, "%l", randomLowercase)
            End While
            While strPass.IndexOf("%u") >= 0
-               strPass = replace1(strPass, "%u", randomUppercase)
+               strPass = replaceFirst(strPass, "%u", randomUppercase)
            End While
            While strPass.IndexOf("%s") >= 0
-               strPass = replace1(strPass, "%s", randomSymbol)
+               strPass = replaceFirst(strPass, "%s", randomSymbol)
            End While
            While strPass.IndexOf("%w") >= 0
-               strPass = replace1(strPass, "%w", randomWord)
+               strPass = replaceFirst(strPass, "%w", randomWord)
            End While
            While strPass.IndexOf("%m") >= 0
-               strPass = replace1(strPass, "%m", randomMixedCaseWord)
+               strPass = replaceFirst(strPass, "%m", randomMixedCaseWord)
            End While
            While strPass.IndexOf("%p") >= 0
                ' A word from the list in proper case.
-               strPass = replace1(strPass, "%p", StrConv(randomWord, VbStrConv.ProperCase))
+               strPass = replaceFirst(strPass, "%p", StrConv(randomWord, VbStrConv.ProperCase))
            End While
            Return strPass
        End Function
@@ -141,7 +141,7 @@ Public Class PasswordGenerator
        ''' Replaces only the first occurrence. findStr must be present, because IndexOf returns -1
        ''' otherwise and Substring throws.
        ''' </summary>
-       Private Function replace1(ByVal str As String, ByVal findStr As String, ByVal replaceStr As String) As String
+       Private Function replaceFirst(ByVal str As String, ByVal findStr As String, ByVal replaceStr As String) As String
            Return str.Substring(0, str.IndexOf(findStr)) + replaceStr + str.Substring(str.IndexOf(findStr) + findStr.Length, str.Length - str.IndexOf(findStr) - findStr.Length)
        End Function
 

@@ -154,9 +154,9 @@ Public Class MultiValuedDN
                     ' a prefix match. For example, "smith" gives (cn=smith*) and (mail=smith*)
                     ' among the six attributes tried.
                     Dim userFilter As String = Me.SearchFilter.Replace("?", cn)
-                    Dim smaccountname As String = ""
-                    smaccountname = SyriVanADUserSearch.FindUser(userFilter, rootentry, SyriVanADUserSearch.MultipleMatchAction.PromptSelection, Nothing, 1000, Nothing)
-                    user = New SyriVanADUser(smaccountname, ADBinding)
+                    Dim userPath As String = ""
+                    userPath = SyriVanADUserSearch.FindUser(userFilter, rootentry, SyriVanADUserSearch.MultipleMatchAction.PromptSelection, Nothing, 1000, Nothing)
+                    user = New SyriVanADUser(userPath, ADBinding)
                     If Not user Is Nothing Then
                         _dn = user.Properties.Item("distinguishedName").Value
                         user.Dispose()

@@ -297,7 +297,7 @@ Partial Public Class SyriVanADUser
     End Property
 
     Public Function UnlockAccount() As Boolean
-        Dim csFunc As String = ""
+        Dim message As String = ""
         Dim iFlags As Integer
         Dim csError As String = "Unlock Account"
         Dim aUser As String = Me.Properties("sAMAccountName").Value.ToString
@@ -310,24 +310,24 @@ Partial Public Class SyriVanADUser
                 Return True
             End If
         Catch ex As System.UnauthorizedAccessException
-            csFunc = "Insufficient permissions to unlock user account"
+            message = "Insufficient permissions to unlock user account"
             If ex.InnerException IsNot Nothing Then
                 ' The inner exception is checked by its type name, so only an inner
                 ' UnauthorizedAccessException keeps the permission message.
                 If ex.InnerException.GetType.ToString = "System.UnauthorizedAccessException" Then
-                    csFunc = "Insufficient permissions to unlock user account"
+                    message = "Insufficient permissions to unlock user account"
                 Else
-                    csFunc = "Unable to unlock user account:" & ex.InnerException.Message
+                    message = "Unable to unlock user account:" & ex.InnerException.Message
                 End If
             Else
-                csFunc = "Unable to unlock user account:" & ex.Message
+                message = "Unable to unlock user account:" & ex.Message
             End If
-            Dim uaEx As New UnauthorizedAccessException(csFunc, ex)
+            Dim uaEx As New UnauthorizedAccessException(message, ex)
 
             Throw uaEx
         Catch ex As System.Exception
-            csFunc = "Unable to unlock user account:" & ex.Message
-            Throw New System.Exception(csFunc, ex)
+            message = "Unable to unlock user account:" & ex.Message
+            Throw New System.Exception(message, ex)
         End Try
     End Function
 
@@ -906,10 +906,10 @@ Partial Public Class SyriVanADUser
             result.Add(Me.Properties("MemberOf").Item(i))
         Next
 
-        Dim DirectoryEntry As DirectoryEntry = Me.GetPrimaryGroup
+        Dim primaryGroup As DirectoryEntry = Me.GetPrimaryGroup
         ' The entry is disposed here because GetPrimaryGroup hands ownership to the caller.
-        result.Add(DirectoryEntry.Properties("distinguishedName").Value)
-        DirectoryEntry.Dispose()
+        result.Add(primaryGroup.Properties("distinguishedName").Value)
+        primaryGroup.Dispose()
         Return result
     End Function
 

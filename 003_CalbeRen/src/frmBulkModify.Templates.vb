@@ -9,7 +9,7 @@ Partial Public Class frmBulkModify
         'Create a new template and add to collection for each attribute selected
         Dim newTemplate As BulkModifyTemplate  'BulkModifyTemplate object
         Dim newIPAddress As Integer 'IP Address for msRADIUSFramedIP Address
-        Dim bttn As TabPage 'Individual TabPage
+        Dim tab As TabPage 'Individual TabPage
         Dim dr As DataRow   'Individual Group
         Dim stroute As DataRow  'Individual Static Route
         Dim newLogonHours As BulkModifyTemplate 'Logonhours Template
@@ -38,10 +38,10 @@ Partial Public Class frmBulkModify
         addOther()
 
         'Add General Tab attributes
-        For Each bttn In TabC.TabPages
+        For Each tab In TabC.TabPages
             ' Runs once for each tab page, in the order of TabC.TabPages, before any of the
             ' templates that follow.
-            Call addTemplates(bttn)
+            Call addTemplates(tab)
         Next
 
         '*** Handle the  Ad Property ***

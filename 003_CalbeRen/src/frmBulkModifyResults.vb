@@ -465,13 +465,13 @@ Public Class frmBulkModifyResults
         ' reload once the previous detail worker has finished, so several quick changes collapse
         ' into one load.
         If loadPending And Not bwkLoadDetail.IsBusy And Not isLoading Then
-            loadDetailAscnc()
+            loadDetailAsync()
             loadPending = False
         End If
 
     End Sub
 
-    Private Sub loadDetailAscnc()
+    Private Sub loadDetailAsync()
 
         Dim xpathList As New ArrayList
 

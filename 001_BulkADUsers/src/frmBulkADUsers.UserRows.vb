@@ -715,7 +715,7 @@ Partial Public Class frmBulkADUsers
 
         ' Bit &H2 set means the account is disabled, and that is checked before lockout. A
         ' disabled account that is also locked shows the disabled image.
-        If (userAC And &H2) = 0 Then
+        If (userAC And SyriVanADUser.ADS_UF_ACCOUNTDISABLE) = 0 Then
             'user account is not disabled 
 
             'if the user is not disabled, but locked

@@ -223,19 +223,16 @@ Public Class PasswordGenerator
 		Return strReturnPassword
 	End Function
 	Private Function randomUppercase() As String
-           Dim strRet As String = Chr(rnd.Next(65, 91))
-           Return strRet
+           Return Chr(rnd.Next(65, 91))
        End Function
 
 	Private Function randomLowercase() As String
-           Dim strRet As String = Chr(rnd.Next(97, 123))
-		Return strRet
+           Return Chr(rnd.Next(97, 123))
 	End Function
 
 	Private Function randomDigit() As String
            ' Next(10) gives 0 to 9.
-           Dim strRet As String = CStr(rnd.Next(10))
-		Return strRet
+           Return CStr(rnd.Next(10))
 	End Function
 
        ''' <summary>

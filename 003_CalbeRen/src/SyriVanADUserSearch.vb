@@ -92,7 +92,7 @@ Public Class SyriVanADUserSearch
 
                         ' Bit 2 of userAccountControl marks the account disabled, and this check
                         ' wins over the lockout check.
-                        If intUserAccountControl And 2 Then
+                        If intUserAccountControl And SyriVanADUser.ADS_UF_ACCOUNTDISABLE Then
                             'The account is disabled
                             newRow.Item("Img") = My.Resources.disableduser
                         ElseIf searchResult.Properties("lockouttime").Count > 0 AndAlso CLng(searchResult.Properties("lockouttime")(0)) > 0 Then

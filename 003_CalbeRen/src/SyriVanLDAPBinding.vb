@@ -21,7 +21,7 @@ Public Class SyriVanLDAPBinding
     ''' -1 means no port in the path. The setter maps every negative value to -1, so
     ''' LDAPBaseBind only has to test for -1.
     ''' </summary>
-    Private _port As Integer = -1
+    Private _port As Integer = DefaultPort
     Private _username As String
     Private _password As String
     Private _rootDN As String
@@ -59,7 +59,7 @@ Public Class SyriVanLDAPBinding
 
     Public Property ServerOrDomain() As String
         Get
-            Return CType(_serverOrDomain, String)
+            Return _serverOrDomain
         End Get
         Set(ByVal Value As String)
             _serverOrDomain = Value
@@ -72,11 +72,11 @@ Public Class SyriVanLDAPBinding
 
     Public Property Port() As Integer
         Get
-            Return CType(_port, Integer)
+            Return _port
         End Get
         Set(ByVal Value As Integer)
             If Value < 0 Then
-                _port = -1
+                _port = DefaultPort
             Else
                 _port = Value
             End If
@@ -89,7 +89,7 @@ Public Class SyriVanLDAPBinding
 
     Public Property UserName() As String
         Get
-            Return CType(_username, String)
+            Return _username
         End Get
         Set(ByVal Value As String)
             ' An empty string is stored as Nothing, so "" and Nothing reach DirectoryEntry the
@@ -108,7 +108,7 @@ Public Class SyriVanLDAPBinding
 
     Public Property Password() As String
         Get
-            Return CType(_password, String)
+            Return _password
         End Get
         Set(ByVal Value As String)
             If Value = "" Then
@@ -121,7 +121,7 @@ Public Class SyriVanLDAPBinding
 
     Public Property RootDN() As String
         Get
-            Return CType(_rootDN, String)
+            Return _rootDN
         End Get
         Set(ByVal Value As String)
             _rootDN = Value
@@ -130,7 +130,7 @@ Public Class SyriVanLDAPBinding
 
     Public Property AuthenticationType() As AuthenticationTypes
         Get
-            Return CType(_authenticationType, System.DirectoryServices.AuthenticationTypes)
+            Return _authenticationType
         End Get
         Set(ByVal Value As AuthenticationTypes)
             _authenticationType = Value
@@ -146,7 +146,7 @@ Public Class SyriVanLDAPBinding
                 s = s + Me.ServerOrDomain
             End If
 
-            If _port <> -1 Then
+            If _port <> DefaultPort Then
                 'This is to ensure the bind is formatted correctly for non standard ports
                 s = s & ":" & _port
             End If

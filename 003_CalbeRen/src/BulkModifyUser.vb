@@ -359,7 +359,6 @@ Public Class BulkModifyUser
                     If commonName = r.OldValues(0) Then
                         r.Detail &= " Common-Name was not changed."
                     Else
-                        'fix for renaming a user that was loaded via gid, required to prevent error resolving name to gid bug
                         If User.Path.StartsWith("LDAP://<GUID=") Then
                             ' The entry is rebound by distinguished name before a rename, because
                             ' it was opened through a <GUID=...> path. This replaces the User
@@ -497,7 +496,7 @@ Public Class BulkModifyUser
                 If r.OldValues(0).ToString = r.NewValues(0).ToString Then
                     r.Result = BulkModifyResult.ResultType.NoChange
                 Else
-                    'fix for renaming a user that was loaded via gid, required to prevent error resolving name to gid bug
+                    ' An entry opened through a <GUID=...> path is rebound by its distinguished name before the move.
                     If User.Path.StartsWith("LDAP://<GUID=") Then
                         User = New SyriVanADUser("LDAP://" & User.Properties("distinguishedName").Value.ToString, User.ADCn)
                     End If
@@ -944,7 +943,7 @@ Public Class BulkModifyUser
     End Function
 
     Private Function uniqueCommonName(ByVal cn As String, ByRef user As SyriVanADUser) As String
-        'fix for changing a user that was opened by GUID, required to prevent error in resolving by GUID
+        ' An entry opened through a <GUID=...> path is rebound by its distinguished name first.
         If user.Path.StartsWith("LDAP://<GUID=") Then
             ' user is ByRef and the caller passes the User field, so this rebind also replaces
             ' Me.User. The later rename then runs against the DN-bound entry.

@@ -495,7 +495,7 @@ Partial Public Class SyriVanADUser
     Public ReadOnly Property GUIDasOctetString() As String
         Get
             ' This produces the \xx byte form used to match objectGUID in an LDAP filter.
-            Return ConvertGuidToOctectString(Me.Guid)
+            Return ConvertGuidToOctetString(Me.Guid)
         End Get
     End Property
 
@@ -829,7 +829,7 @@ Partial Public Class SyriVanADUser
         Return retVal
     End Function
 
-    Public Shared Function ConvertGuidToOctectString(ByVal objectGuid As System.Guid) As String
+    Public Shared Function ConvertGuidToOctetString(ByVal objectGuid As System.Guid) As String
         Dim byteGuid As Byte() = objectGuid.ToByteArray()
         Dim queryGuid As String = ""
         Dim b As Byte

@@ -531,7 +531,7 @@ Partial Public Class frmBulkModify
     ''' Local path and connect-drive are exclusive. Checking one clears and disables the other. The
     ''' local-path check is applied first, so it wins if both are set at once.
     ''' </summary>
-    Private Sub EmableTSHomeFolder_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkTSLocalPath.CheckedChanged, chkTSConnect.CheckedChanged
+    Private Sub EnableTSHomeFolder_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkTSLocalPath.CheckedChanged, chkTSConnect.CheckedChanged
         If chkTSLocalPath.Checked Then
             chkTSConnect.Checked = False
             chkTSConnect.Enabled = False

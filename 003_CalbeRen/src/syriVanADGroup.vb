@@ -74,7 +74,7 @@ Public Class SyriVanADGroup
     ''' </summary>
     ReadOnly Property GUIDasOctetString() As String
         Get
-            Return ConvertGuidToOctectString(Me.Guid)
+            Return ConvertGuidToOctetString(Me.Guid)
         End Get
     End Property
 
@@ -106,7 +106,7 @@ Public Class SyriVanADGroup
 
     End Function
 
-    Shared Function ConvertGuidToOctectString(ByVal objectGuid As System.Guid) As String
+    Shared Function ConvertGuidToOctetString(ByVal objectGuid As System.Guid) As String
         '
         ' Convert GUID to an octet string
         '

@@ -1,7 +1,7 @@
 ' Stand-in for the Excel automation server (ProgId "Excel.Application"), a Windows program that
 ' can't be had here. Under Mono, CreateObject("Excel.Application") finds the class below by its
 ' ProgId attribute when this library sits in the program's folder.
-' It has only the members datatable2Excel (001_BulkADUsers/src/frmBulkADUsers.ExportAndGridEdit.vb) calls:
+' It has only the members datatable2Excel (BulkADUsers/frmBulkADUsers.ExportAndGridEdit.vb) calls:
 ' Workbooks.Add, Worksheets(1), Range("A1").Resize(r, c).Value = array, Font.Bold,
 ' Font.ColorIndex, Interior.ColorIndex, UsedRange.EntireColumn.AutoFit, SaveAs, Close, Quit.
 ' SaveAs writes the cells that were given to the named file as tab-delimited text (UTF-8).

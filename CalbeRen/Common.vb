@@ -56,7 +56,7 @@ Public Class Common
             Dim Temparr() As String = temp.Split(","c)
             Array.Reverse(Temparr)
             temp = String.Join("/", Temparr)
-            temp = dcNames & temp.Replace("/OU=", "/").Replace("<<comma>>", ",").Replace("<<comma>>", ",")
+            temp = dcNames & temp.Replace("/OU=", "/").Replace("<<comma>>", ",")
             Return temp
         Catch ex As Exception
             Return dn

@@ -62,6 +62,9 @@ Public Class frmBulkModifyResults
         Set(ByVal value As String)
             'If detail log is loading in background, wait until it is done before loading a new file
             While bwkLoadDetail.IsBusy
+                ' IsBusy clears only when the completion runs on this thread, so messages are
+                ' handled while waiting.
+                Application.DoEvents()
                 Threading.Thread.Sleep(100)
             End While
 
@@ -74,6 +77,8 @@ Public Class frmBulkModifyResults
             tvLog.EndUpdate()
 
             clearResults()
+            ' Open stays off until the load below completes and displayXMLStats turns it on.
+            bttnOpen.Enabled = False
 
             'Get all statistics from the log file      
             tsStatus.Text = "Loading log file, please wait..."
@@ -200,6 +205,10 @@ Public Class frmBulkModifyResults
     Private Sub bwkLoad_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bwkLoad.RunWorkerCompleted
 
         displayXMLStats()
+        If e.Error IsNot Nothing Then
+            lblNotes.Text = "The log file could not be loaded: " & e.Error.Message
+            lblNotes.ForeColor = failureColor
+        End If
 
         tsStatus.Text = "Ready"
 
@@ -296,7 +305,9 @@ Public Class frmBulkModifyResults
     End Sub
 
     Private Sub getXMLDetail()
-        pState = New ProgressState
+        ' A progress state of its own, so a reload during a rollback leaves the rollback's counts
+        ' and errors alone.
+        Dim pState As New ProgressState
 
         Dim xnodes As XmlNodeList = xmlDoc.SelectNodes(detailXPath)
 
@@ -462,9 +473,9 @@ Public Class frmBulkModifyResults
 
     Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         ' Checkbox changes and stats refreshes only set loadPending. This 200 ms timer starts a
-        ' reload once the previous detail worker has finished, so several quick changes collapse
-        ' into one load.
-        If loadPending And Not bwkLoadDetail.IsBusy And Not isLoading Then
+        ' reload once the previous detail worker has finished and the log is loaded, so several
+        ' quick changes collapse into one load.
+        If loadPending And Not bwkLoadDetail.IsBusy And Not bwkLoad.IsBusy And Not isLoading Then
             loadDetailAsync()
             loadPending = False
         End If
@@ -683,8 +694,7 @@ Public Class frmBulkModifyResults
         Dim newLog As New BulkModifyLog
         newLog.CreateNew(_defaultLogFileFolder, True)
 
-        ' pState is shared with the detail loader. RunWorkerCompleted reads ErrorText from this
-        ' reset instance.
+        ' RunWorkerCompleted reads ErrorText from this reset instance.
         pState = New ProgressState
 
         Dim searchcriteria As String
@@ -788,7 +798,7 @@ Public Class frmBulkModifyResults
                         ' Every reverted attribute must have an OldValues element. An empty one
                         ' gives a template with no values.
                         For Each oldValuexNav In attribxNav.SelectSingleNode("OldValues").SelectChildren("Value", "")
-                            oldValueString = oldValuexNav.InnerXml
+                            oldValueString = oldValuexNav.Value
 
                             ' Binary old values are Base64 text unless they start with
                             ' "ExternalFile:". Those 13 characters are stripped to leave the entry
@@ -866,19 +876,25 @@ Public Class frmBulkModifyResults
     End Sub
 
     Private Sub bwkRollback_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bwkRollback.RunWorkerCompleted
-        MessageBox.Show("Rollback completed", "Rollback", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        If e.Error IsNot Nothing Then
+            MessageBox.Show("Rollback failed: " & e.Error.Message, "Rollback", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Else
+            MessageBox.Show("Rollback completed", "Rollback", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End If
 
         lnkCancelRollback.Visible = False
         tsProgress.Visible = False
         tsStatus.Text = "Ready"
-        'Open result in new form
-        Dim rollbackResults As New frmBulkModifyResults(ADBinding)
-        rollbackResults.Text = "Rollback Results"
-        ' Setting the log file starts that form's own load. ErrorLog is set afterwards, so any
-        ' error text opens on the Error Log tab.
-        rollbackResults.BulkModifyLogFile = rollbackLog
-        rollbackResults.ErrorLog = pState.ErrorText
-        rollbackResults.Show()
+        If e.Error Is Nothing Then
+            'Open result in new form
+            Dim rollbackResults As New frmBulkModifyResults(ADBinding)
+            rollbackResults.Text = "Rollback Results"
+            ' Setting the log file starts that form's own load. ErrorLog is set afterwards, so any
+            ' error text opens on the Error Log tab.
+            rollbackResults.BulkModifyLogFile = rollbackLog
+            rollbackResults.ErrorLog = pState.ErrorText
+            rollbackResults.Show()
+        End If
         bttnRollback.Enabled = True
         bttnOpen.Enabled = True
 

@@ -111,7 +111,7 @@ Imports System.IO
                         Else
                             .WriteElementString("Value", Convert.ToBase64String(CType(newValue, Byte())))
                         End If
-                    Else
+                    ElseIf Not newValue Is Nothing Then
                         .WriteElementString("Value", newValue.ToString)
                     End If
                 Next

@@ -85,7 +85,8 @@ Public Class BulkModifyLogTests
                 Result(dialIn, RT.Failure, False),
                 Result(photo, RT.Success, big, New Byte() {1, 2, 3}, big.Clone),
                 Result(New T("Password", "Secret1", T.FrameworkTypes.String, T.ModifyModes.Replace), RT.Success, "old"),
-                Result(New T("description", "new", T.FrameworkTypes.String, T.ModifyModes.Replace), RT.NoChange, Nothing, "x")}
+                Result(New T("description", "new", T.FrameworkTypes.String, T.ModifyModes.Replace), RT.NoChange, Nothing, "x"),
+                Result(New T("mail", Nothing, T.FrameworkTypes.String, T.ModifyModes.Replace), RT.ValidationError)}
             Run(log, "addResult", res)
         Next
         log.WriteEndUser()
@@ -107,6 +108,8 @@ Public Class BulkModifyLogTests
         Assert.Equal("AQID", old(1).InnerText)
         Assert.Null(user.SelectSingleNode("Attribute[@Name='Password']/OldValues"))
         Assert.Equal(1, user.SelectNodes("Attribute[@Name='description']/OldValues/Value").Count)
+        ' A new value of Nothing writes no Value element, as an old one does.
+        Assert.Empty(user.SelectNodes("Attribute[@Name='mail']/NewValues/Value"))
         Assert.Contains("Total Failures:1", doc.OuterXml)
         Assert.Contains("Total Successful:2", doc.OuterXml)
         Using z As New ICSharpCode.SharpZipLib.Zip.ZipFile(log.LogFilePath.Substring(0, log.LogFilePath.Length - 4) & "_data")
@@ -122,5 +125,27 @@ Public Class BulkModifyLogTests
             Assert.Equal(big, Run(f, "getFile", old(0).InnerText.Substring(13)))
         End Using
         Directory.Delete(dir, True)
+    End Sub
+
+    <Fact>
+    Public Sub ResultsFormReportsALogItCannotLoad()
+        Dim broken As String = Path.GetTempFileName
+        File.WriteAllText(broken, "<SyriVanBulkModifyLog>")
+        Using f As New frmBulkModifyResults(Path.GetTempPath)
+            Dim load As ComponentModel.BackgroundWorker = Field(f, "_bwkLoad")
+            f.BulkModifyLogFile = broken
+            ' Open stays off while the log loads, so it cannot start the loader a second time.
+            Assert.False(f.Controls.Find("bttnOpen", True)(0).Enabled)
+            Dim until As Date = Now.AddSeconds(30)
+            Do While load.IsBusy And Now < until
+                Application.DoEvents()
+                Threading.Thread.Sleep(10)
+            Loop
+            Threading.Thread.Sleep(200)
+            Application.DoEvents()
+            Assert.StartsWith("The log file could not be loaded: ", f.Controls.Find("lblNotes", True)(0).Text)
+            Assert.True(f.Controls.Find("bttnOpen", True)(0).Enabled)
+        End Using
+        File.Delete(broken)
     End Sub
 End Class

@@ -132,6 +132,10 @@ Public Class BulkModifyUser
             Catch ex As Exception
                 r.Result = BulkModifyResult.ResultType.Failure
                 r.Detail = ex.Message
+                ' The copy's staged values are dropped, and the caller turns its template into a
+                ' Warning.
+                User.RefreshCache()
+                Throw
             End Try
             addResult(r)
         Else
@@ -150,9 +154,9 @@ Public Class BulkModifyUser
                     If r.Result = BulkModifyResult.ResultType.Success Then
                         ' After a successful change to one of these remote-access attributes, its
                         ' values are copied into the matching saved attribute. A failed copy
-                        ' downgrades this template's result to Warning, not Failure. The copy also
-                        ' adds its own entry to BulkModifyResults, so the counts can exceed the
-                        ' number of templates.
+                        ' downgrades this template's result to Warning, not Failure. A successful
+                        ' copy also adds its own entry to BulkModifyResults, so the counts can
+                        ' exceed the number of templates.
                         Select Case r.AttributeName.ToLower
                             Case "msradiusframedroute"
                                 Try
@@ -802,10 +806,10 @@ Public Class BulkModifyUser
                         r.Detail &= "Unable to remove user from it's primary group. '" & primaryGroupDN & "' was not specified in the replace.  Primary group membership must be changed to remove the user from this group."
                     Else
                         modified = True
-                        Dim group As New DirectoryEntry("LDAP://" & oldValue)
+                        Dim group As New DirectoryEntry("LDAP://" & oldValue, User.ADCn.UserName, User.ADCn.Password, User.ADCn.AuthenticationType)
                         ' Group membership is changed by calling Remove on the group entry. This
                         ' takes effect at once, outside the user's property cache, so a later
-                        ' failed commit does not undo it. Group entries are bound without the
+                        ' failed commit does not undo it. Group entries are bound with the
                         ' credentials in User.ADCn.
                         group.Invoke("Remove", New Object() {User.Path})
                         group.Dispose()
@@ -825,14 +829,14 @@ Public Class BulkModifyUser
                         r.Detail &= "Unable to remove user from it's primary group. '" & primaryGroupDN & "' was specified to be removed.  Primary group membership must be changed to remove the user from this group."
                     Else
                         modified = True
-                        Dim group As New DirectoryEntry("LDAP://" & newValue)
+                        Dim group As New DirectoryEntry("LDAP://" & newValue, User.ADCn.UserName, User.ADCn.Password, User.ADCn.AuthenticationType)
                         group.Invoke("Remove", New Object() {User.Path})
                         group.Dispose()
                     End If
                 End If
             ElseIf r.ModifyMode = BulkModifyTemplate.ModifyModes.Append Or r.ModifyMode = BulkModifyTemplate.ModifyModes.Replace Then
                 modified = True
-                Dim group As New DirectoryEntry("LDAP://" & newValue)
+                Dim group As New DirectoryEntry("LDAP://" & newValue, User.ADCn.UserName, User.ADCn.Password, User.ADCn.AuthenticationType)
                 group.Invoke("Add", New Object() {User.Path})
                 group.Dispose()
             End If
@@ -869,6 +873,9 @@ Public Class BulkModifyUser
             Catch ex As Exception
                 r.Result = BulkModifyResult.ResultType.Failure
                 r.Detail = "Failure setting Primary GroupId.  Note: User must already be a member of the specified group. " & ex.Message
+                ' The refused value is dropped from the cache, so later commits for this user do
+                ' not send it again.
+                User.RefreshCache()
             End Try
         End If
     End Sub

@@ -925,9 +925,9 @@ Partial Public Class SyriVanADUser
         Dim strSIDAccountDomain As String = Account.AccountDomainSid.ToString
         Dim PrimaryGroupIDString As String = strSIDAccountDomain & "-" & intPrimaryGroupID.ToString
 
-        ' The <SID=...> form binds by SID wherever the group sits. The caller owns this entry and
-        ' must dispose it.
-        Dim primaryGroupDirectoryEntry As DirectoryEntry = New System.DirectoryServices.DirectoryEntry("LDAP://<SID=" & PrimaryGroupIDString & ">")
+        ' The <SID=...> form binds by SID wherever the group sits, with the credentials in ADCn.
+        ' The caller owns this entry and must dispose it.
+        Dim primaryGroupDirectoryEntry As DirectoryEntry = New System.DirectoryServices.DirectoryEntry("LDAP://<SID=" & PrimaryGroupIDString & ">", ADCn.UserName, ADCn.Password, ADCn.AuthenticationType)
 
         Return primaryGroupDirectoryEntry
 

@@ -104,6 +104,9 @@ Public Class BulkModifyJobTests
                     Control(f, "bttnSunday").PerformClick()
                     Control(f, "bttnSaturday").PerformClick()
                     hours = Control(f, "LogonHours1").LogonHours
+                    ' A primary group none of them is in is refused; the changes after it still go in.
+                    Control(f, "chkEnablePrimaryGroup").Checked = True
+                    Control(f, "cboPrimaryGroup").SelectedIndex = Control(f, "cboPrimaryGroup").FindStringExact("Sales Group")
                     Control(f, "chkEnableAssignStaticIP").Checked = True
                     Control(f, "chkAssignStaticIP").Checked = True
                     Control(f, "IpAddress1").ipAddress = "192.168.1.200"
@@ -142,6 +145,7 @@ Public Class BulkModifyJobTests
                 Dim xml As String = IO.File.ReadAllText(log)
                 Assert.Contains("<Value>C:\Home\gking</Value>", xml)
                 Assert.Contains("TsUserEx.dll is required", xml)
+                Assert.Contains("Failure setting Primary GroupId", xml)
             End Using
         Finally
             restore()
@@ -200,15 +204,30 @@ Public Class BulkModifyJobTests
                 IO.File.WriteAllText(log, "<SyriVanBulkModifyLog Date=""" & Now.ToString & """ User=""u"" Computer=""c"">" &
                     "<UserMod UserGUID=""" & Users(frm).Rows.Find("asmith")("GUID").ToString & """ Path=""LDAP://" & Server & "/" & dns(1) & Root & """ Num=""1"">" &
                     "<Attribute Name=""description"" FrameworkType=""String"" Mode=""Replace"" Result=""Success"" Detail="""">" &
-                    "<OldValues><Value>Old text</Value></OldValues><NewValues/></Attribute></UserMod></SyriVanBulkModifyLog>")
+                    "<OldValues><Value>Old &amp; &lt;text&gt;</Value></OldValues><NewValues/></Attribute></UserMod></SyriVanBulkModifyLog>")
                 results("frmBulkModifyResults", Sub(r)
                     r.BulkModifyLogFile = log
                     WhenDone(Function() Not busy(r, "bwkLoad"), Sub() rollback(r, Sub(rr) Exit Sub))
                 End Sub)
                 Run(frm, "RollbackModificationsToolStripMenuItem_Click", Nothing, Nothing)
                 WaitIdle(frm)
-                Assert.Equal("Old text", values(0, "description").Single)
+                Assert.Equal("Old & <text>", values(0, "description").Single)
                 Assert.Empty(values(1, "description"))
+
+                ' A rollback that stops on a GUID it cannot read says so and opens no results.
+                IO.File.WriteAllText(log, IO.File.ReadAllText(log).Replace(Users(frm).Rows.Find("asmith")("GUID").ToString, "not a GUID"))
+                Dim box As Func(Of String) = CloseNext("Rollback", Function(b) CStr(Field(b, "msgbox_text")))
+                results("frmBulkModifyResults", Sub(r)
+                    r.BulkModifyLogFile = log
+                    WhenDone(Function() Not busy(r, "bwkLoad"), Sub()
+                        Click(r, "bttnRollback")
+                        WhenDone(Function() box() IsNot Nothing, AddressOf r.Close)
+                    End Sub)
+                End Sub)
+                Run(frm, "RollbackModificationsToolStripMenuItem_Click", Nothing, Nothing)
+                WaitIdle(frm)
+                Assert.StartsWith("Rollback failed: ", box())
+                Assert.DoesNotContain(Application.OpenForms.Cast(Of Form), Function(x) x.Text = "Rollback Results")
             End Using
         Finally
             restore()

@@ -185,6 +185,27 @@ Public Class DirectoryTests
     End Sub
 
     <Fact>
+    Public Sub BulkModifyChangesGroupsWithTheConnectionsAccount()
+        ' ADSI_USER stands for the account the tool runs as; without it, entries opened with no
+        ' user name bind anonymously, which may not change a group.
+        Dim runAs As String = Environment.GetEnvironmentVariable("ADSI_USER")
+        Dim sales As String = "CN=Sales Group,OU=Sales,OU=Staff,DC=corp,DC=example"
+        Environment.SetEnvironmentVariable("ADSI_USER", Nothing)
+        Try
+            Dim b As New BulkModifyUser(Hlee(), New List(Of BulkModifyTemplate) From {
+                New BulkModifyTemplate("memberOf", sales, BulkModifyTemplate.FrameworkTypes.String, BulkModifyTemplate.ModifyModes.Append)})
+            b.ApplyModifications()
+            Assert.Equal("memberOf - Success", b.ResultText)
+        Finally
+            Environment.SetEnvironmentVariable("ADSI_USER", runAs)
+        End Try
+        Using u As SyriVanADUser = Hlee(), g As New DirectoryEntry("LDAP://localhost/" & sales, Admin, Pwd)
+            Assert.Contains(sales, u.GetGroups.Cast(Of String))
+            g.Invoke("Remove", New Object() {u.Path})
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SchemaGivesAttributeDefinitionsAndClassAttributes()
         Dim p As New SyriVanADSchemaProperty(Bind, "sAMAccountName")
         Assert.True(p.IsSingleValued)

@@ -588,12 +588,17 @@ Partial Public Class frmBulkADUsers
             Dim onlineVersion As String = SolreNo.Common.ReadFromURL(My.Resources.LatestVersionURL)
             Dim currentVersion As String = Application.ProductVersion
             If SolreNo.Common.VersionCheck(onlineVersion, currentVersion) = SolreNo.Common.VersionCompare.Older Then
-                showAbout()
+                e.Result = True
             End If
         Catch ex As Exception
 
         End Try
 
+    End Sub
+
+    Private Sub bwkVersionCheck_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bwkVersionCheck.RunWorkerCompleted
+        ' The about box is shown on the form's own thread.
+        If e.Result = True Then showAbout()
     End Sub
 
     Private Sub versionCheck()

@@ -175,40 +175,46 @@ Partial Public Class frmBulkADUsers
 
             ' The template list is empty only when UpdateAttributes is empty. In that case the
             ' user is neither modified nor added back to the grid.
-            If template.Count > 0 Then 'at eat one object found
+            ' A user that addUser refuses, or whose change throws, is reported like a bind error, and
+            ' the remaining rows are still processed.
+            Try
+                If template.Count > 0 Then 'at eat one object found
 
-                If updateInfo.BindingColumn.ToLower = "adspath" Then
-                    Dim bu As BulkModifyUser = New BulkModifyUser(user, template)
-                    bu.ApplyModifications()
-                    bmLog.AddUser(bu)
-                    ' addUser runs after ApplyModifications, so the grid row shows the values read
-                    ' back after the change.
-                    addUser(user)
-
-                    'Don't forget to close/dispose the DirEntry if you have created it in the previous code
-                    user.Dispose()
-
-                Else
-
-                    For Each u As SearchResult In userSR
-                        user = New CalbeRen.SyriVanADUser(u.Path, adBinding)
-
+                    If updateInfo.BindingColumn.ToLower = "adspath" Then
                         Dim bu As BulkModifyUser = New BulkModifyUser(user, template)
                         bu.ApplyModifications()
                         bmLog.AddUser(bu)
+                        ' addUser runs after ApplyModifications, so the grid row shows the values read
+                        ' back after the change.
                         addUser(user)
 
                         'Don't forget to close/dispose the DirEntry if you have created it in the previous code
                         user.Dispose()
 
-                    Next
-                    'properly dispose of the search result collection
-                    userSR.Dispose()
+                    Else
+
+                        For Each u As SearchResult In userSR
+                            user = New CalbeRen.SyriVanADUser(u.Path, adBinding)
+
+                            Dim bu As BulkModifyUser = New BulkModifyUser(user, template)
+                            bu.ApplyModifications()
+                            bmLog.AddUser(bu)
+                            addUser(user)
+
+                            'Don't forget to close/dispose the DirEntry if you have created it in the previous code
+                            user.Dispose()
+
+                        Next
+                        'properly dispose of the search result collection
+                        userSR.Dispose()
+
+                    End If
+
 
                 End If
-
-
-            End If
+            Catch ex As Exception
+                updateInfo.Progress.AddError("Error updating '" & bindingValue & "' :" & ex.Message)
+            End Try
 
             updateInfo.Progress.ItemsProcessed += 1
             If updateInfo.Progress.PercentageComplete > updateInfo.Progress.PreviousPercentageComplete Then '(we want something so we don't flood the UI with too many messages)

@@ -141,6 +141,7 @@ Public Class BulkModifyLogTests
                 Application.DoEvents()
                 Threading.Thread.Sleep(10)
             Loop
+            ' The completion may run on the test host's own threads, a moment after IsBusy clears.
             Threading.Thread.Sleep(200)
             Application.DoEvents()
             Assert.StartsWith("The log file could not be loaded: ", f.Controls.Find("lblNotes", True)(0).Text)

@@ -200,8 +200,9 @@ Public Class DirectoryTests
             Environment.SetEnvironmentVariable("ADSI_USER", runAs)
         End Try
         Using u As SyriVanADUser = Hlee(), g As New DirectoryEntry("LDAP://localhost/" & sales, Admin, Pwd)
-            Assert.Contains(sales, u.GetGroups.Cast(Of String))
+            Dim groups As ArrayList = u.GetGroups
             g.Invoke("Remove", New Object() {u.Path})
+            Assert.Contains(sales, groups.Cast(Of String))
         End Using
     End Sub
 
